@@ -46,4 +46,36 @@ Public Class HelpTests
         Assert.Equal("VBCALC.PASがありません", Forms.Form17.Text1.Text)
         Assert.Equal(-1, FlagRegist)
     End Sub
+
+    <Fact>
+    Public Sub ManualShowsTheManualUntilItsWindowCloses()
+        ChDir(Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..")))
+        Dim seen As Boolean
+        Dim closer As New Threading.Thread(Sub()
+                                               For i = 1 To 100
+                                                   Threading.Thread.Sleep(200)
+                                                   If Windows("Vbcalc.htm") = 1 Then
+                                                       seen = True
+                                                       Xdotool("search --onlyvisible --name ^Vbcalc.htm$ windowkill")
+                                                       Exit For
+                                                   End If
+                                               Next
+                                           End Sub)
+        closer.Start()
+        Forms.Form1.Show()
+        Forms.Form1.Command8.PerformClick()
+        Forms.Form6.Command5.PerformClick()
+        Assert.True(seen)
+        closer.Join()
+    End Sub
+
+    <Fact>
+    Public Sub ManualWithoutABrowserShowsAnErrorBox()
+        LastBox = Nothing
+        Forms.Form1.Show()
+        Forms.Form1.Command8.PerformClick()
+        Answer("OK")
+        Forms.Form6.Command5.PerformClick()
+        Assert.NotNull(LastBox)
+    End Sub
 End Class

@@ -4,7 +4,7 @@ Imports System.Threading
 
 ''' <summary>
 ''' Runs the launcher as its own process on the test display: it ends itself, so it cannot run
-''' inside the test process. xdotool reads and clicks its windows.
+''' inside the test process. Ui.Xdotool reads and clicks its windows.
 ''' </summary>
 Public Class LauncherTests
     Private ReadOnly bin As String = AppDomain.CurrentDomain.BaseDirectory
@@ -13,19 +13,6 @@ Public Class LauncherTests
         Dim info As New ProcessStartInfo("mono", Path.Combine(bin, "WindowsApplication1.exe")) With {
             .WorkingDirectory = folder, .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
         Return Process.Start(info)
-    End Function
-
-    Private Shared Function Xdotool(ByVal command As String) As String
-        Dim p = Process.Start(New ProcessStartInfo("xdotool", command) With {
-            .UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim output = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return output
-    End Function
-
-    ''' <summary>How many visible windows of this display have the given title.</summary>
-    Private Shared Function Windows(ByVal title As String) As Integer
-        Return Xdotool("search --onlyvisible --name . getwindowname %@").Split({ControlChars.Lf}).Count(Function(n) n.Trim() = title)
     End Function
 
     Private Shared Function Calculators() As Integer()

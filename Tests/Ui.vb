@@ -4,6 +4,8 @@
 ''' Drives the calculator's own windows, as a user does, through their default instances.
 ''' </summary>
 Friend Module Ui
+    ''' <summary>The title of the last box that Answer answered.</summary>
+    Friend LastBox As String
     Friend ReadOnly Forms As Vbcalc.My.MyProject.MyForms = Vbcalc.My.MyProject.Forms
 
     ''' <summary>Types text into Form1.Text1, presses Calc and returns Label1.</summary>
@@ -46,6 +48,7 @@ Friend Module Ui
                                For Each box As Form In Application.OpenForms
                                    If Not box.Modal Then Continue For
                                    t.Stop()
+                                   LastBox = box.Text
                                    For Each c As Control In All(box)
                                        If text IsNot Nothing AndAlso TypeOf c Is TextBox Then c.Text = text
                                    Next
@@ -57,6 +60,19 @@ Friend Module Ui
                            End Sub
         t.Start()
     End Sub
+
+    Friend Function Xdotool(ByVal command As String) As String
+        Dim p = Process.Start(New ProcessStartInfo("xdotool", command) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim output = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return output
+    End Function
+
+    ''' <summary>How many visible windows of this display have the given title.</summary>
+    Friend Function Windows(ByVal title As String) As Integer
+        Return Xdotool("search --onlyvisible --name . getwindowname %@").Split({ControlChars.Lf}).Count(Function(n) n.Trim() = title)
+    End Function
 
     Private Iterator Function All(ByVal parent As Control) As IEnumerable(Of Control)
         For Each c As Control In parent.Controls

@@ -725,8 +725,8 @@ Dialog:
         ' are computed directly. Any other name is looked up as a registered user function, with
         ' its np arguments in q(1..np). On error FlagError is 1 and the return value is 0.
         Dim i, j, m, jj, st As Integer
-        Dim fi, fj, m1, jt As Integer
-        Dim a, b, c, d, s, t3, t4, fac, cons, xjt, xxx1 As Double
+        Dim fi, fj, m1 As Integer
+        Dim a, b, c, d, s, t3, t4, fac, cons, xjt, xxx1, jt As Double
         Dim t(Esize \ 20) As Double
         Dim ajs(7), bjs(7), ajy(7), bjy(7) As Double
         Dim ypa(Esize) As Double
@@ -2306,7 +2306,7 @@ Dialog:
         ElseIf IsNumeric(d) Then
             b = Val(d)
         Else
-            k = InputCheckInteg(c)
+            k = InputCheckInteg(d)
             If k < 0 Then
                 moji = d
                 b = InputCheck(moji)
@@ -2330,10 +2330,10 @@ Dialog:
         If IsNumeric(en) Then
             n = Val(en)
         Else
-            k = InputCheckInteg(c)
+            k = InputCheckInteg(en)
             If k < 0 Then
-                moji = c
-                a = InputCheck(moji)
+                moji = en
+                n = InputCheck(moji)
             Else
                 ret_val = InputBox(en, "データ入力", "0")
                 If IsNumeric(ret_val) = False Then
@@ -2499,7 +2499,7 @@ Dialog1:
         ElseIf IsNumeric(d) Then
             b = Val(d)
         Else
-            l = InputCheckInteg(c)
+            l = InputCheckInteg(d)
             If l < 0 Then
                 moji = d
                 b = InputCheck(moji)
@@ -2526,10 +2526,10 @@ Dialog1:
             If IsNumeric(en) Then
                 n = Val(en)
             Else
-                l = InputCheckInteg(c)
+                l = InputCheckInteg(en)
                 If l < 0 Then
-                    moji = c
-                    a = InputCheck(moji)
+                    moji = en
+                    n = InputCheck(moji)
                 Else
                     ret_val = InputBox(en, "データ入力", "0")
                     If IsNumeric(ret_val) = False Then
@@ -2609,10 +2609,10 @@ continue2:
         If IsNumeric(en) Then
             h = Val(en)
         Else
-            l = InputCheckInteg(c)
+            l = InputCheckInteg(en)
             If l < 0 Then
-                moji = c
-                a = InputCheck(moji)
+                moji = en
+                h = InputCheck(moji)
             Else
                 ret_val = InputBox(en, "データ入力", "0")
                 If IsNumeric(ret_val) = False Then
@@ -3003,7 +3003,7 @@ gogo:
                                 ' counted in IfCount. Otherwise FlagIfEffect marks the result as
                                 ' not to be shown.
                                 If FlagIf = 1 And IfVar = code(j) Then
-                                    ifk = IfCheck(s)
+                                    ifk = IfCheck(ret_val)
                                     If ifk = 0 Then
                                         code(j) = Str(ret_val)
                                         IfCount = IfCount + 1
@@ -3332,7 +3332,7 @@ Dialog:
         ElseIf IsNumeric(sok) Then
             sou = Val(sok)
         Else
-            ii = InputCheckInteg(sos)
+            ii = InputCheckInteg(sok)
             If ii < 0 Then
                 moji = sok
                 sou = InputCheck(moji)
