@@ -1,4 +1,3 @@
-Imports System.IO
 
 Public Class Form1Tests
     Implements IDisposable

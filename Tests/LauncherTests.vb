@@ -1,6 +1,3 @@
-Imports System.Diagnostics
-Imports System.IO
-Imports System.Threading
 
 ''' <summary>
 ''' Runs the launcher as its own process on the test display: it ends itself, so it cannot run
@@ -29,7 +26,7 @@ Public Class LauncherTests
     <Fact>
     Public Sub StartsTheCalculatorAfterItsSplash()
         Dim p = Start(bin)
-        Thread.Sleep(2000)
+        Threading.Thread.Sleep(2000)
         Assert.Equal(1, Windows("VBCalc  ver.8.54"))
         Assert.Empty(Calculators())
         Assert.True(p.WaitForExit(10000))
@@ -43,14 +40,14 @@ Public Class LauncherTests
     <Fact>
     Public Sub ItsButtonEndsItAtOnce()
         Dim p = Start(bin)
-        Thread.Sleep(2000)
+        Threading.Thread.Sleep(2000)
         Dim w = Xdotool("search --onlyvisible --name ""^VBCalc  ver""").Split(ControlChars.Lf)(0)
         ' The button's centre, scaled as the window is scaled from its designed 407 pixels.
         Dim geometry = Xdotool("getwindowgeometry --shell " & w)
         Dim scale = CInt(geometry.Split({"WIDTH="}, StringSplitOptions.None)(1).Split(ControlChars.Lf)(0)) / 407
         Xdotool(String.Format("mousemove --window {0} {1} {2} click 1", w, CInt(347 * scale), CInt(120 * scale)))
         Assert.True(p.WaitForExit(1500))
-        Thread.Sleep(3000)
+        Threading.Thread.Sleep(3000)
         Assert.Empty(Calculators())
     End Sub
 
@@ -60,7 +57,7 @@ Public Class LauncherTests
         Directory.CreateDirectory(folder)
         Dim p = Start(folder)
         Try
-            Thread.Sleep(9000)
+            Threading.Thread.Sleep(9000)
             Assert.False(p.HasExited)
             Assert.Equal(1, Windows("エラー"))
         Finally

@@ -83,3 +83,27 @@ Friend Module Ui
         Next
     End Function
 End Module
+
+Friend Module Pictures
+    ''' <summary>What the screen shows of a control.</summary>
+    Friend Function Screen(ByVal c As Control) As Bitmap
+        Application.DoEvents()
+        Dim shot As New Bitmap(c.ClientSize.Width, c.ClientSize.Height)
+        Using g = Graphics.FromImage(shot)
+            g.CopyFromScreen(c.PointToScreen(Point.Empty), Point.Empty, shot.Size)
+        End Using
+        Return shot
+    End Function
+
+    ''' <summary>The places of the bluish pixels of a picture.</summary>
+    Friend Function BluePixels(ByVal shot As Bitmap) As List(Of Point)
+        Dim found As New List(Of Point)
+        For x = 0 To shot.Width - 1
+            For y = 0 To shot.Height - 1
+                Dim p = shot.GetPixel(x, y)
+                If p.B > 150 And p.R < 100 And p.G < 100 Then found.Add(New Point(x, y))
+            Next
+        Next
+        Return found
+    End Function
+End Module

@@ -1125,7 +1125,7 @@ L0:
         ' i1 is the sign carried from the previous sample; after an exact 0 it is 0 and the next
         ' nonzero sample sets it.
         i1 = Math.Sign(next_val)
-        If Math.Abs(next_val) <= eps Then
+        If FlagError = 0 And Math.Abs(next_val) <= eps Then
             nSol = nSol + 1
             solution(nSol) = val_x
             i1 = Math.Sign(next_val)
@@ -1152,7 +1152,7 @@ L0:
             val_x = valx
             valx = JyoKaimin + distance * j
             next_val = PolishEvalution(next_box)
-            If Math.Abs(next_val) <= eps Then
+            If FlagError = 0 And Math.Abs(next_val) <= eps Then
                 nSol = nSol + 1
                 ' More than SolSize roots is error 30; the jump to L2 still lists the roots found
                 ' so far.
@@ -1183,8 +1183,8 @@ L0:
                 End If
             End If
 L0:
+            ' An evaluation error or too many roots; its message is already shown.
             If FlagError = 1 Then
-                UserError((30))
                 FlagGraph = -1
                 GoTo L2
             End If
@@ -1209,7 +1209,7 @@ L0:
         valx = JyoKaimax
         val_x = valx
         next_val = PolishEvalution(next_box)
-        If Math.Abs(next_val) <= eps Then
+        If FlagError = 0 And Math.Abs(next_val) <= eps Then
             nSol = nSol + 1
             If nSol > SolSize Then
                 UserError((30))
@@ -1512,7 +1512,7 @@ L4:
         Binary2_val = PolishEvalution(next_box2)
         next1_val = Binary1_val - Binary2_val
         i1 = Math.Sign(next1_val)
-        If Math.Abs(next1_val) <= eps Then
+        If FlagError = 0 And Math.Abs(next1_val) <= eps Then
             nSol = nSol + 1
             solution(nSol) = val_x
             ' solval keeps f at the point, which equals g there within eps.
@@ -1550,7 +1550,7 @@ L4:
             Next i
             Binary2_val = PolishEvalution(next_box2)
             next1_val = Binary1_val - Binary2_val
-            If Math.Abs(next1_val) <= eps Then
+            If FlagError = 0 And Math.Abs(next1_val) <= eps Then
                 nSol = nSol + 1
                 If nSol > SolSize Then
                     UserError((30))
@@ -1590,8 +1590,8 @@ L4:
                 End If
             End If
 L0:
+            ' An evaluation error or too many roots; its message is already shown.
             If FlagError = 1 Then
-                UserError((30))
                 FlagGraph = -1
                 GoTo L2
             End If
@@ -1625,7 +1625,7 @@ L0:
         Next i
         Binary2_val = PolishEvalution(next_box2)
         next1_val = Binary1_val - Binary2_val
-        If Math.Abs(next1_val) <= eps Then
+        If FlagError = 0 And Math.Abs(next1_val) <= eps Then
             nSol = nSol + 1
             If nSol > SolSize Then
                 UserError((30))
@@ -1837,7 +1837,7 @@ L0:
             cf(k1) = coef(k1)
         Next k1
         tempmoji = MaxJisu
-        tempmoji = Factoring(-Jyoken, tempmoji, (0))
+        tempmoji = Factoring(-Jyoken, tempmoji, (1))
         FlagExpand = -1
         Exit Sub
 L0:
@@ -2124,7 +2124,7 @@ L0:
             next_point = (LeftX + RightX) / 2
             valx = next_point
             next_val = PolishEvalution(nsp)
-            If Math.Abs(next_val) <= eps Then
+            If FlagError = 0 And Math.Abs(next_val) <= eps Then
                 nSol = nSol + 1
                 If nSol > SolSize Then
                     UserError((30))
@@ -2155,9 +2155,13 @@ L0:
     Private Sub List1_DoubleClick(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles List1.DoubleClick
         '選択した解をテキストボックスに移す
         Dim b As Double
-        ' SelectedIndex + 1 is used as the index into solution, which matches only while the list
-        ' holds one line per root in solution order.
-        b = solution(List1.SelectedIndex + 1)
+        ' The list holds one line per root, or an x and a y line per intersection after Inter
+        ' without Round; either line of a pair gives its x.
+        If List1.Items.Count > 1 AndAlso Microsoft.VisualBasic.Left(List1.Items(1), 2) = "y=" Then
+            b = solution(List1.SelectedIndex \ 2 + 1)
+        Else
+            b = solution(List1.SelectedIndex + 1)
+        End If
         If FlagRound > 0 Then '四捨五入指定
             Text6.Text = Calc45(b)
         Else
