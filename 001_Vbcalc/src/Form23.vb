@@ -116,7 +116,7 @@ Friend Class Form23
 		Text2.Text = CStr(record.n)
 		Text3.Text = CStr(record.top)
 		Text4.Text = CStr(record.last)
-		Text5.Text = "VSCALC形式のﾃﾞｰﾀです"
+		Text5.Text = "VBCALC形式のﾃﾞｰﾀです"
 		' ReadFlag codes: 1 WAVE, 2 VBCALC, 3 VBSTAT, 5 Excel statistics, 6 Excel matrix, 7
 		' VBCONT; below 1 means nothing is loaded.
 		ReadFlag = 2
@@ -592,6 +592,8 @@ ErrorHandler:
 		ival1 = CInt(bl2 + 256 * (bm2 + 256 * (bh2 + 256 * tb2)))
 		Text2.Text = CStr(ival1)
 		'change data size to data*1
+		' The byte count becomes a sample count: 2 bytes a sample at 16 bits, twice that in stereo.
+		If [sbyte] = 16 Then ival1 = ival1 \ (2 * streo)
 		If ival1 > 500000 Then
 			record.n = 500000
 		Else

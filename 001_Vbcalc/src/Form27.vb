@@ -119,7 +119,7 @@ Friend Class Form27
 		' Entries 1 to 30 are indexed by degrees of freedom; by the branches below, entries 31, 32
 		' and 33 stand for 40, 60 and 120, and entry 34 is used from 120 up. t holds the 1% values
 		' and Alpha1 the 5% ones.
-		t(1) = 63.675
+		t(1) = 63.657
 		t(2) = 9.925
 		t(3) = 5.841
 		t(4) = 4.604
@@ -193,11 +193,11 @@ Friend Class Form27
 			If Nu >= 120 Then
 				k = t(34)
 			ElseIf Nu >= 60 Then 
-				k = t(32) - (Nu - 60) * (t(33) - t(32)) / 60
+				k = t(32) + (Nu - 60) * (t(33) - t(32)) / 60
 			ElseIf Nu >= 40 Then 
-				k = t(31) - (Nu - 40) * (t(32) - t(31)) / 20
+				k = t(31) + (Nu - 40) * (t(32) - t(31)) / 20
 			ElseIf Nu >= 30 Then 
-				k = t(30) - (Nu - 30) * (t(31) - t(30)) / 10
+				k = t(30) + (Nu - 30) * (t(31) - t(30)) / 10
 			Else 
 				If Nu > 0 Then
 					k = t(Nu)
@@ -212,11 +212,11 @@ Friend Class Form27
 			If Nu >= 120 Then
 				k = Alpha1(34)
 			ElseIf Nu >= 60 Then 
-				k = Alpha1(32) - (Nu - 60) * (Alpha1(33) - Alpha1(32)) / 60
+				k = Alpha1(32) + (Nu - 60) * (Alpha1(33) - Alpha1(32)) / 60
 			ElseIf Nu >= 40 Then 
-				k = Alpha1(31) - (Nu - 40) * (Alpha1(32) - Alpha1(31)) / 20
+				k = Alpha1(31) + (Nu - 40) * (Alpha1(32) - Alpha1(31)) / 20
 			ElseIf Nu >= 30 Then 
-				k = Alpha1(30) - (Nu - 30) * (Alpha1(31) - Alpha1(30)) / 10
+				k = Alpha1(30) + (Nu - 30) * (Alpha1(31) - Alpha1(30)) / 10
 			Else 
 				If Nu > 0 Then
 					k = Alpha1(Nu)
@@ -1059,13 +1059,13 @@ Errorhandler:
 			' 30 to 119. These guards keep every interpolation inside ranges where its step is
 			' set, so the bands above and these conditions must be changed together.
 			If k1 > 6 And k1 < 24 And j1 > 30 And j1 < 120 Then
-				kai2 = xx(i, j) + (I2 - k1) * (xx(i + 1, j) - xx(i, j)) / Istep
-				kai3 = xx(i, j + 1) + (I2 - k1) * (xx(i + 1, j + 1) - xx(i, j + 1)) / Istep
-				kai1 = kai2 + (Jtop - j1) * (kai3 - kai2) / Jstep
+				kai2 = xx(i + 1, j) - (I2 - k1) * (xx(i + 1, j) - xx(i, j)) / Istep
+				kai3 = xx(i + 1, j + 1) - (I2 - k1) * (xx(i + 1, j + 1) - xx(i, j + 1)) / Istep
+				kai1 = kai3 - (Jtop - j1) * (kai3 - kai2) / Jstep
 			ElseIf k1 > 6 And k1 < 24 And (j1 <= 30 Or j1 >= 120) Then 
-				kai1 = xx(i, j) + (I2 - k1) * (xx(i + 1, j) - xx(i, j)) / Istep
+				kai1 = xx(i + 1, j) - (I2 - k1) * (xx(i + 1, j) - xx(i, j)) / Istep
 			ElseIf (k1 <= 6 Or k1 >= 24) And j1 > 30 And j1 < 120 Then 
-				kai1 = xx(i, j) + (Jtop - j1) * (xx(i, j + 1) - xx(i, j)) / Jstep
+				kai1 = xx(i, j + 1) - (Jtop - j1) * (xx(i, j + 1) - xx(i, j)) / Jstep
 			Else 
 				kai1 = xx(i, j)
 			End If
@@ -1109,13 +1109,13 @@ Errorhandler:
 				j = j1
 			End If
 			If k1 > 6 And k1 < 24 And j1 > 30 And j1 < 120 Then
-				kai2 = x1x1(i, j) + (I2 - k1) * (x1x1(i + 1, j) - x1x1(i, j)) / Istep
-				kai3 = x1x1(i, j + 1) + (I2 - k1) * (x1x1(i + 1, j + 1) - x1x1(i, j + 1)) / Istep
-				kai1 = kai2 + (Jtop - j1) * (kai3 - kai2) / Jstep
+				kai2 = x1x1(i + 1, j) - (I2 - k1) * (x1x1(i + 1, j) - x1x1(i, j)) / Istep
+				kai3 = x1x1(i + 1, j + 1) - (I2 - k1) * (x1x1(i + 1, j + 1) - x1x1(i, j + 1)) / Istep
+				kai1 = kai3 - (Jtop - j1) * (kai3 - kai2) / Jstep
 			ElseIf k1 > 6 And k1 < 24 And (j1 <= 30 Or j1 >= 120) Then 
-				kai1 = x1x1(i, j) + (I2 - k1) * (x1x1(i + 1, j) - x1x1(i, j)) / Istep
+				kai1 = x1x1(i + 1, j) - (I2 - k1) * (x1x1(i + 1, j) - x1x1(i, j)) / Istep
 			ElseIf (k1 <= 6 Or k1 >= 24) And j1 > 30 And j1 < 120 Then 
-				kai1 = x1x1(i, j) + (Jtop - j1) * (x1x1(i, j + 1) - x1x1(i, j)) / Jstep
+				kai1 = x1x1(i, j + 1) - (Jtop - j1) * (x1x1(i, j + 1) - x1x1(i, j)) / Jstep
 			Else 
 				kai1 = x1x1(i, j)
 			End If
@@ -1260,19 +1260,19 @@ Errorhandler:
 			If i >= 100 Then
 				kai1 = xx(37)
 			ElseIf i >= 90 Then 
-				kai1 = xx(36) - (i - 90) * (xx(37) - xx(36)) / 10
+				kai1 = xx(36) + (i - 90) * (xx(37) - xx(36)) / 10
 			ElseIf i >= 80 Then 
-				kai1 = xx(35) - (i - 80) * (xx(36) - xx(35)) / 10
+				kai1 = xx(35) + (i - 80) * (xx(36) - xx(35)) / 10
 			ElseIf i >= 70 Then 
-				kai1 = xx(34) - (i - 70) * (xx(35) - xx(34)) / 10
+				kai1 = xx(34) + (i - 70) * (xx(35) - xx(34)) / 10
 			ElseIf i >= 60 Then 
-				kai1 = xx(33) - (i - 60) * (xx(34) - xx(33)) / 10
+				kai1 = xx(33) + (i - 60) * (xx(34) - xx(33)) / 10
 			ElseIf i >= 50 Then 
-				kai1 = xx(32) - (i - 50) * (xx(33) - xx(32)) / 10
+				kai1 = xx(32) + (i - 50) * (xx(33) - xx(32)) / 10
 			ElseIf i >= 40 Then 
-				kai1 = xx(31) - (i - 40) * (xx(32) - xx(31)) / 10
+				kai1 = xx(31) + (i - 40) * (xx(32) - xx(31)) / 10
 			ElseIf i >= 30 Then 
-				kai1 = xx(30) - (i - 30) * (xx(31) - xx(30)) / 10
+				kai1 = xx(30) + (i - 30) * (xx(31) - xx(30)) / 10
 			Else 
 				' Zero degrees of freedom, such as a single count of 1, stop here with code 46.
 				If i > 0 Then
@@ -1288,19 +1288,19 @@ Errorhandler:
 			If i >= 100 Then
 				kai1 = Alpha1(37)
 			ElseIf i >= 90 Then 
-				kai1 = Alpha1(36) - (i - 90) * (Alpha1(37) - Alpha1(36)) / 10
+				kai1 = Alpha1(36) + (i - 90) * (Alpha1(37) - Alpha1(36)) / 10
 			ElseIf i >= 80 Then 
-				kai1 = Alpha1(35) - (i - 80) * (Alpha1(36) - Alpha1(35)) / 10
+				kai1 = Alpha1(35) + (i - 80) * (Alpha1(36) - Alpha1(35)) / 10
 			ElseIf i >= 70 Then 
-				kai1 = Alpha1(34) - (i - 70) * (Alpha1(35) - Alpha1(34)) / 10
+				kai1 = Alpha1(34) + (i - 70) * (Alpha1(35) - Alpha1(34)) / 10
 			ElseIf i >= 60 Then 
-				kai1 = Alpha1(33) - (i - 60) * (Alpha1(34) - Alpha1(33)) / 10
+				kai1 = Alpha1(33) + (i - 60) * (Alpha1(34) - Alpha1(33)) / 10
 			ElseIf i >= 50 Then 
-				kai1 = Alpha1(32) - (i - 50) * (Alpha1(33) - Alpha1(32)) / 10
+				kai1 = Alpha1(32) + (i - 50) * (Alpha1(33) - Alpha1(32)) / 10
 			ElseIf i >= 40 Then 
-				kai1 = Alpha1(31) - (i - 40) * (Alpha1(32) - Alpha1(31)) / 10
+				kai1 = Alpha1(31) + (i - 40) * (Alpha1(32) - Alpha1(31)) / 10
 			ElseIf i >= 30 Then 
-				kai1 = Alpha1(30) - (i - 30) * (Alpha1(31) - Alpha1(30)) / 10
+				kai1 = Alpha1(30) + (i - 30) * (Alpha1(31) - Alpha1(30)) / 10
 			Else 
 				If i > 0 Then
 					kai1 = Alpha1(i)
