@@ -1656,11 +1656,11 @@ ErrorExit:
 
         c = 0
         For k = 0 To n
-            ' Row d + 1 holds y index d in ascending order and column k + 1 holds x index k. Row 0
-            ' carries the axis ranges.
+            ' Row 1 holds the largest y index, as ReadData expects, and column k + 1 holds x index
+            ' k. Row 0 carries the axis ranges.
             For d = 0 To m
                 c = c + 1
-                MatData(d + 1, k + 1) = contour(k, d)
+                MatData(m - d + 1, k + 1) = contour(k, d)
             Next d
         Next k
 
