@@ -119,6 +119,12 @@ Friend Class Form21
         '    音の場合は、1秒間の区間に分け、さらに1秒間の音で分ける
         '---------------------------
         freq = Val(Mid(ComboBox1.Text, 1, 5))   '  ０以上の整数
+        ' When FlagRegist is -1, rates above 11025 are cut to 11025 and error 110 is shown, before
+        ' the header's rate is chosen.
+        If freq > 11025 And FlagRegist = -1 Then
+            freq = 11025 : ComboBox1.Text = LTrim(Str(freq)) & "Hz"
+            UserError(110)
+        End If
         ' flagWave is set only for these three rates; any other text leaves its earlier value.
         If freq = 11025 Then
             flagWave = 1
@@ -128,11 +134,6 @@ Friend Class Form21
             flagWave = 3
         End If
 
-        ' When FlagRegist is -1, rates above 11025 are cut to 11025 and error 110 is shown.
-        If freq > 11025 And FlagRegist = -1 Then
-            freq = 11025 : ComboBox1.Text = Str(freq) & "Hz"
-            UserError(110)
-        End If
         interval = 1 / freq                   ' 時間間隔
         ' Number of sample points is (valmax-valmin)*freq; for example, 0 to 2 sec at 11025 gives
         ' 22050.
@@ -163,7 +164,8 @@ Friend Class Form21
         fo1 = Text3.Text
         If fo1 = "" Then
             fo1 = "vbcsound.wav"
-        Else : fo1 = fo1 + ".wav"
+        ElseIf LCase(Microsoft.VisualBasic.Right(fo1, 4)) <> ".wav" Then
+            fo1 = fo1 + ".wav"
         End If
         Fnum = FreeFile()                    '　ファイルオープン
         ' A backslash is added only when CurDir does not already end with one, as at a drive root.

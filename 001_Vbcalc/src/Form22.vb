@@ -334,7 +334,7 @@ Friend Class Form22
 
 		On Error GoTo equeue1
 
-		dx = (xmax - xmin) / frequency
+		dx = 1 / frequency
 
 		delta = ng / frequency
 		' Sample count for the range. Range 0 to 1 at 11025 Hz gives 11025, and the loops below
@@ -627,8 +627,8 @@ equeue2:
 
 		If FFTWay = 1 Then
 			For i1 = 0 To ngg - 1
-				sx2(i1) = s1(i1) / (i2 - 1)
-				sy2(i1) = s2(i1) / (i2 - 1)
+				sx2(i1) = s1(i1) / i2
+				sy2(i1) = s2(i1) / i2
 			Next i1
 			For i1 = 0 To i3 - 1
 
@@ -837,7 +837,7 @@ event1:
 
 		If FFTWay = 1 Then
 			For i1 = 0 To ngg - 1
-				sx(i1) = s1(i1) / (i4 - 1)
+				sx(i1) = s1(i1) / i4
 			Next i1
 			For i1 = 0 To i3 - 1
 
@@ -981,7 +981,7 @@ event1:
 
 		If FFTWay = 1 Then
 			For i1 = 0 To ngg - 1
-				sx(i1) = s1(i1) / (i2 - 1)
+				sx(i1) = s1(i1) / i2
 
 			Next i1
 			For i1 = 0 To ngg - 1
@@ -1807,7 +1807,7 @@ event2:
 
 			i2 = 2 ^ i3
 			i1 = i2 / 2
-			s1 = (-3) / i1
+			s1 = (-pi) / i1
 			s2 = 0
 
 			For j = 1 To i1
@@ -1849,7 +1849,7 @@ event2:
 		For i = 0 To ngg - 1
 
 			If FFTMenu = 1 Then
-				zfftRe(i) = zft3(i)
+				zfftRe(i) = zft3(i + 1)
 
 			ElseIf FFTMenu = 2 Then
 				zfftRe(i) = zft1(i)
@@ -1857,7 +1857,7 @@ event2:
 			ElseIf FFTMenu = 3 Then
 				zfftRe(i) = zft2(i)
 			End If
-			zfftIm(i) = zft4(i)
+			zfftIm(i) = zft4(i + 1)
 
 		Next i
 
@@ -1873,12 +1873,12 @@ event2:
 		If Wfn = 1 Then          '方形窓
 			wf = 1.0#
 		ElseIf Wfn = 2 Then     'ハニング窓
-			wf = 0.5 - 0.5 * Math.Cos(6 * k / (ngg - 1))
+			wf = 0.5 - 0.5 * Math.Cos(2 * pi * k / (ngg - 1))
 		ElseIf Wfn = 3 Then     'ハミング窓
-			wf = 0.54 - 0.46 * Math.Cos(6 * k / (ngg - 1))
+			wf = 0.54 - 0.46 * Math.Cos(2 * pi * k / (ngg - 1))
 
 		ElseIf Wfn = 4 Then     'ブラックマン窓
-			wf = 0.42 - 0.5 * Math.Cos(6 * k / (ngg - 1)) + 0.08 * Math.Cos(12 * k / (ngg - 1))
+			wf = 0.42 - 0.5 * Math.Cos(2 * pi * k / (ngg - 1)) + 0.08 * Math.Cos(4 * pi * k / (ngg - 1))
 
 		End If
 
@@ -1886,17 +1886,14 @@ event2:
 
 	Private Sub Check1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check1.CheckedChanged
 		If Check1.Checked Then
+			' Clearing Check2 first: its handler resets the source to the formula.
+			Check2.Checked = False
 			FFTflag = 1
 			FlagFrequency = -1
 			If ReadFlag = 1 Then
 				frequency = wavefrequency
 				ComboBox1.Text = Str(frequency) & "Hz"
 			End If
-
-
-			' Clearing Check1 runs its CheckedChanged handler when it was ticked, and that handler
-			' also sets FFTflag and FlagFrequency.
-			Check2.Checked = False
 
 		Else
 			FFTflag = 0
@@ -1923,15 +1920,14 @@ event2:
 
 	Private Sub Check2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check2.CheckedChanged
 		If Check2.Checked Then
+			' Clearing Check1 first: its handler resets the source to the formula.
+			Check1.Checked = False
 			FFTflag = 2
 			FlagFrequency = -1
 			If ReadFlag = 2 Then
 				frequency = wavefrequency
 				ComboBox1.Text = Str(frequency) & "Hz"
 			End If
-			' Clearing Check2 runs its CheckedChanged handler when it was ticked, and that handler
-			' also sets FFTflag and FlagFrequency.
-			Check1.Checked = False
 		Else
 			FFTflag = 0
 			FlagFrequency = 1

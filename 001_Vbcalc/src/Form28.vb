@@ -79,8 +79,8 @@ Friend Class Form28
 
         min = data3D(0, 0)
         max = data3D(0, 0)
-        For i = 1 To spectfft - 1
-            For j = 1 To freqfft - 1
+        For i = 0 To spectfft - 1
+            For j = 0 To freqfft - 1
                 If (data3D(i, j) < min) Then
                     min = data3D(i, j)
                 End If
