@@ -36,6 +36,9 @@ Public Class Form1Tests
     Public Sub CalcRefusesUnbalancedParentheses()
         Assert.Equal("", Calc("(2+3"))
         Assert.Equal(Message(23), ErrorShown())
+        ' The open error window shows each new message.
+        Calc("1/0")
+        Assert.Equal(Message(11), ErrorShown())
     End Sub
 
     <Fact>
