@@ -36,13 +36,8 @@ Public Class ContourTests
     Public Sub PlotDrawsTheLevels()
         Calc("x^2+y^2")
         Assert.Equal("0 ～ 2", f.Label5.Text)
-        ' Level 1 is the unit circle, around the middle of the plot, whose padded axes run
-        ' symmetrically about 0.
-        Dim shot = Plot("0", "2", "1")
-        Dim cx = shot.Width / 2, cy = shot.Height / 2
-        Dim radii = BluePixels(shot).Select(Function(p) Math.Sqrt((p.X - cx) ^ 2 + (p.Y - cy) ^ 2)).Where(Function(r) r > 5).ToArray()
-        Assert.True(radii.Length > 50)
-        Assert.InRange(radii.Min() / radii.Max(), 0.8, 1)
+        ' Level 1 is the unit circle.
+        AssertCircle(Plot("0", "2", "1"))
     End Sub
 
     <Fact>
@@ -98,11 +93,7 @@ Public Class ContourTests
         Directory.CreateDirectory(folder)
         Forms.Form29.Text1.Text = Path.Combine(folder, "plane.vbxy")
         Forms.Form29.Command1.PerformClick()
-        Forms.Form1.Command18.PerformClick()
-        Forms.Form23.Dir1.Path = folder
-        Forms.Form23.File1.Path = folder
-        Forms.Form23.File1.SelectedItem = "plane.vbxy"
-        Forms.Form23.Command1.PerformClick()
+        LoadFile(folder, "plane.vbxy")
         ' The other windows are closed so that none hides the drawing.
         Forms.Form23.Close()
         Forms.Form29.Close()

@@ -110,11 +110,7 @@ Public Class FftTests
         Forms.Form21.Command1.PerformClick()
         Forms.Form21.Close()
         ChDir(keep)
-        Forms.Form1.Command18.PerformClick()
-        Forms.Form23.Dir1.Path = folder
-        Forms.Form23.File1.Path = folder
-        Forms.Form23.File1.SelectedItem = "vbcsound.wav"
-        Forms.Form23.Command1.PerformClick()
+        LoadFile(folder, "vbcsound.wav")
         Forms.Form23.Close()
         f.Check2.CheckState = CheckState.Checked
         f.Check1.CheckState = CheckState.Checked

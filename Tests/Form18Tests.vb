@@ -28,13 +28,7 @@ Public Class Form18Tests
     Public Sub GoDrawsTheCurve()
         Dim f = Graph("x^2+y^2-1")
         Assert.Equal("", ErrorShown())
-        ' The blue pixels form a ring around the middle of the plot, whose axes run
-        ' symmetrically about 0.
-        Dim shot = Screen(f.PictureBox1)
-        Dim cx = shot.Width / 2, cy = shot.Height / 2
-        Dim radii = BluePixels(shot).Select(Function(p) Math.Sqrt((p.X - cx) ^ 2 + (p.Y - cy) ^ 2)).ToArray()
-        Assert.True(radii.Length > 50)
-        Assert.InRange(radii.Min() / radii.Max(), 0.85, 1)
+        AssertCircle(Screen(f.PictureBox1))
     End Sub
 
     <Fact>

@@ -28,12 +28,8 @@ Public Class LoadTests
         CloseError()
     End Sub
 
-    ''' <summary>Chooses the folder and the file in Form23's lists, as a user does, and presses Load.</summary>
     Private Sub Load(ByVal name As String)
-        f.Dir1.Path = folder
-        f.File1.Path = folder
-        f.File1.SelectedItem = name
-        f.Command1.PerformClick()
+        LoadFile(folder, name)
     End Sub
 
     Private Sub Write(ByVal name As String, ByVal ParamArray lines() As String)

@@ -40,11 +40,7 @@ Public Class StatTests
         Dim folder = Path.Combine(Path.GetTempPath(), "vbcalc-stat")
         Directory.CreateDirectory(folder)
         File.WriteAllLines(Path.Combine(folder, "rows.vbs"), {"VBSTAT", "2", "3", "10", "20", "30", "20", "20", "20"})
-        Forms.Form1.Command18.PerformClick()
-        Forms.Form23.Dir1.Path = folder
-        Forms.Form23.File1.Path = folder
-        Forms.Form23.File1.SelectedItem = "rows.vbs"
-        Forms.Form23.Command1.PerformClick()
+        LoadFile(folder, "rows.vbs")
         Forms.Form23.Close()
     End Sub
 

@@ -17,6 +17,15 @@ Friend Module Ui
         Return f.Label1.Text
     End Function
 
+    ''' <summary>Opens Load (Form23) from Form1 and loads a file chosen in its folder and file lists.</summary>
+    Friend Sub LoadFile(ByVal folder As String, ByVal name As String)
+        Forms.Form1.Command18.PerformClick()
+        Forms.Form23.Dir1.Path = folder
+        Forms.Form23.File1.Path = folder
+        Forms.Form23.File1.SelectedItem = name
+        Forms.Form23.Command1.PerformClick()
+    End Sub
+
     ''' <summary>The message the error window shows, or "" while it is closed.</summary>
     Friend Function ErrorShown() As String
         If Not Forms.Form3.Visible Then Return ""
@@ -94,6 +103,17 @@ Friend Module Pictures
         End Using
         Return shot
     End Function
+
+    ''' <summary>
+    ''' The bluish pixels form a ring around the middle of a plot whose axes run symmetrically
+    ''' about 0, as the circle x^2+y^2=1 does.
+    ''' </summary>
+    Friend Sub AssertCircle(ByVal shot As Bitmap)
+        Dim cx = shot.Width / 2, cy = shot.Height / 2
+        Dim radii = BluePixels(shot).Select(Function(p) Math.Sqrt((p.X - cx) ^ 2 + (p.Y - cy) ^ 2)).ToArray()
+        Assert.True(radii.Length > 50)
+        Assert.InRange(radii.Min() / radii.Max(), 0.8, 1)
+    End Sub
 
     ''' <summary>The places of the bluish pixels of a picture.</summary>
     Friend Function BluePixels(ByVal shot As Bitmap) As List(Of Point)
