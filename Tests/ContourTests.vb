@@ -28,6 +28,7 @@ Public Class ContourTests
 
     Private Function Plot(ByVal low As String, ByVal high As String, ByVal stepping As String) As Bitmap
         f.Text7.Text = low : f.Text8.Text = high : f.Text9.Text = stepping
+        ShowSettled(Forms.Form11)
         f.Command3.PerformClick()
         Return Screen(Forms.Form11.PictureBox1)
     End Function
@@ -43,6 +44,7 @@ Public Class ContourTests
     <Fact>
     Public Sub CubeDrawsTheSurface()
         Calc("x^2+y^2")
+        ShowSettled(Forms.Form11)
         f.Command4.PerformClick()
         Dim shot = Screen(Forms.Form11.PictureBox1)
         Assert.True(BluePixels(shot).Count > 200)

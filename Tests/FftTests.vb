@@ -58,6 +58,14 @@ Public Class FftTests
     End Sub
 
     <Fact>
+    Public Sub DataListsTheSamples()
+        Go("x", "1")
+        f.Command8.PerformClick()
+        Assert.True(Forms.Form29.Visible)
+        Forms.Form29.Close()
+    End Sub
+
+    <Fact>
     Public Sub TheRestrictedVersionCutsThePoints()
         Go("sin(2*PI*1000*x)", "1", "256")
         Assert.Equal("128", f.ComboBox2.Text)
@@ -90,6 +98,7 @@ Public Class FftTests
         Go("2+sin(2*PI*1000*x)", "1")
         f.Command4.PerformClick()
         Dim zeroHertz = Plotted()(1).y
+        ShowSettled(Forms.Form28)
         f.Command7.PerformClick()
         Assert.True(Forms.Form28.Visible)
         Assert.True(BluePixels(Screen(Forms.Form28.PictureBox1)).Count > 100)

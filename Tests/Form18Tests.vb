@@ -18,6 +18,7 @@ Public Class Form18Tests
         Forms.Form1.Text1.Text = formula
         Forms.Form1.Command2.PerformClick()
         Dim f = Forms.Form18
+        ShowSettled(f)
         f.Text1.Text = "-2" : f.Text2.Text = "2" : f.Text3.Text = "21"
         f.Text4.Text = "-2" : f.Text5.Text = "2" : f.Text6.Text = "21"
         f.Command1.PerformClick()

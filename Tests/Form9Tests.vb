@@ -53,6 +53,8 @@ Public Class Form9Tests
         Forms.Form1.Text1.Text = "(x+1)*(x-2)"
         f.Command7.PerformClick()
         Assert.Equal("x^2-x-2", f.Text5.Text)
+        f.Command8.PerformClick()
+        Assert.Equal("x^2-x-2", Forms.Form1.Text1.Text)
     End Sub
 
     <Fact>

@@ -37,6 +37,16 @@ Public Class HelpTests
     End Sub
 
     <Fact>
+    Public Sub VersionShowsTheVersion()
+        LastBox = Nothing
+        Forms.Form1.Show()
+        Forms.Form1.Command8.PerformClick()
+        Answer("OK")
+        Forms.Form6.Command3.PerformClick()
+        Assert.Equal("Version Number", LastBox)
+    End Sub
+
+    <Fact>
     Public Sub RegistWithoutAPasswordFileSaysSo()
         Forms.Form1.Show()
         Forms.Form1.Command8.PerformClick()

@@ -17,6 +17,18 @@ Friend Module Ui
         Return f.Label1.Text
     End Function
 
+    ''' <summary>
+    ''' Shows a window that is drawn on and lets its first paint pass, which on X11 comes late and
+    ''' would wipe drawing done before it.
+    ''' </summary>
+    Friend Sub ShowSettled(ByVal window As Form)
+        window.Show()
+        For i = 1 To 10
+            Application.DoEvents()
+            Threading.Thread.Sleep(30)
+        Next
+    End Sub
+
     ''' <summary>Opens Load (Form23) from Form1 and loads a file chosen in its folder and file lists.</summary>
     Friend Sub LoadFile(ByVal folder As String, ByVal name As String)
         Forms.Form1.Command18.PerformClick()
