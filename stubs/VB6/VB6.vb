@@ -28,10 +28,6 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
                 text = Strings.Left(v & New String(" "c, length), length)
             End Set
         End Property
-
-        Public Overrides Function ToString() As String
-            Return text
-        End Function
     End Class
 
     ''' <summary>The drives (mount points) of this machine; Drive is the chosen one.</summary>
@@ -146,23 +142,17 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
             End Set
         End Property
 
-        Public Property Pattern As String
-            Get
-                Return masks
-            End Get
+        Public WriteOnly Property Pattern As String
             Set(ByVal value As String)
                 masks = value
                 Fill()
             End Set
         End Property
 
-        Public Property FileName As String
+        Public ReadOnly Property FileName As String
             Get
                 Return If(SelectedItem Is Nothing, "", CStr(SelectedItem))
             End Get
-            Set(ByVal value As String)
-                SelectedItem = value
-            End Set
         End Property
 
         Private Sub Fill()
