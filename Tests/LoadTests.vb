@@ -90,6 +90,17 @@ Public Class LoadTests
         Assert.Equal(3, ReadFlag)
         Assert.Equal({"2", "3"}, {Forms.Form25.Label3.Text, Forms.Form25.Label4.Text})
         Assert.Equal({20.0F, 20, 20}, Row(1))
+        Forms.Form1.Command4.PerformClick()
+        Forms.Form25.Text1.Text = "2"
+        Forms.Form25.Command1.PerformClick()
+        Forms.Form1.Command4.PerformClick()
+        Assert.Equal({"VBSTAT形式のﾃﾞｰﾀです", "2", "3", "2"}, {Forms.Form25.Label14.Text, Forms.Form25.Label3.Text, Forms.Form25.Label4.Text, Forms.Form25.Text1.Text})
+        Forms.Form1.Command19.PerformClick()
+        Forms.Form27.Check1.CheckState = CheckState.Checked
+        Forms.Form27.Text2.Text = "-1"
+        Forms.Form27.Command1.PerformClick()
+        Assert.Equal({"20", "0"}, {Forms.Form27.Text4.Text, Forms.Form27.Text5.Text})
+        Forms.Form27.Close()
         Write("plane.vbxy", "VBCONT", "3", "2", "0", "1", "0", "1", "1 2 3 ", "4 5 6 ")
         Load("plane.vbxy")
         Assert.Equal(7, ReadFlag)

@@ -8,7 +8,7 @@ Friend Class Form25
     Inherits System.Windows.Forms.Form
 
     Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
-        Me.Close()
+        Me.Hide()
     End Sub
 
     Private Sub Form25_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
