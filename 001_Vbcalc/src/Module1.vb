@@ -860,7 +860,7 @@ Dialog:
                 Next
                 c = (pi / 2) - Math.Sqrt(1 - cons) * c
                 If a < 0 Then
-                    c = pi + c
+                    c = -c
                 End If
             Case "acos"
                 If a > 1 Or a < -1 Then
@@ -887,7 +887,7 @@ Dialog:
                 ' pi/2 minus the arcsine of |a| is the arccosine of |a|.
                 c = (pi / 2) - c
                 If a < 0 Then
-                    c = pi + c
+                    c = pi - c
                 End If
             Case "atan"
                 c = Math.Atan(a)
@@ -1051,7 +1051,7 @@ Dialog:
                     yn = 1.0
                     ypri = a / 2.0
                     jn = 2.0 * (Math.Log(a / 2.0) + eulerconst) * yn / pio
-                    jprim = (ypri * jn - 2.0 / (pio * a)) / jn
+                    jprim = (ypri * jn - 2.0 / (pio * a)) / yn
 
                     If fi = 0 Then
                         c = jn
@@ -1866,9 +1866,10 @@ Dialog:
                     Case ","
                         If ib < i Then
                             tmp_f = Mid(FuncMoji, ib, i - ib)
-                            If FlagError = 1 Then
+                            If IsNumeric(tmp_f) Then
                                 j = 1
                                 UserError(j)
+                                FlagError = 1
                                 Exit Sub
                             End If
                             k = k + 1
@@ -1947,7 +1948,7 @@ Dialog:
     '//////////////////////////////////////////////////////////////////
     Public Sub InputAnalize(ByRef moji As String)
         ' Tokenizer for text typed into a prompt. It accepts only numbers, PI, E, + - * / ^ and
-        ' parentheses; any other name ends it early.
+        ' parentheses; any other name ends it with Table.n = -1, which InputCheck reports.
         Dim i, m, k, ib As Integer
         Dim moji1, moji2 As String
         ReDim Preserve Table.Fname(Nsize)
@@ -1980,7 +1981,7 @@ Dialog:
                         ElseIf Table.Fname(k) = "PI" Or Table.Fname(k) = "E" Then
                             Table.State(k) = 3
                         Else
-                            Exit Sub
+                            GoTo Dialog
                         End If
                     ElseIf LTrim$(Table.Fname(k)) = "(" Then
                         k = k + 1
@@ -2004,7 +2005,7 @@ Dialog:
                         ElseIf Table.Fname(k) = "PI" Or Table.Fname(k) = "E" Then
                             Table.State(k) = 3
                         Else
-                            Exit Sub
+                            GoTo Dialog
                         End If
                     End If
                     k = k + 1
@@ -2022,7 +2023,7 @@ Dialog:
                         ElseIf Table.Fname(k) = "PI" Or Table.Fname(k) = "E" Then
                             Table.State(k) = 3
                         Else
-                            Exit Sub
+                            GoTo Dialog
                         End If
                     End If
                     k = k + 1
@@ -2038,6 +2039,7 @@ Dialog:
                 Exit Sub
             End If
             Table.Fname(k) = Mid$(moji, ib, m - ib + 1)
+            If Not IsNumeric(Table.Fname(k)) And Table.Fname(k) <> "PI" And Table.Fname(k) <> "E" Then GoTo Dialog
             Table.State(k) = 3
             Table.Value(k) = 4
         End If
@@ -2045,6 +2047,7 @@ Dialog:
         Exit Sub
 Dialog:
         FileClose()
+        Table.n = -1
 
     End Sub
     '//////////////////////////////////////////////////////////////////
@@ -2058,6 +2061,7 @@ Dialog:
         InputAnalize(moji)
         st = InputTransfer()
         ret_val = InputEvalution(st)
+        If Table.n < 0 Then FlagError = 1
         Return ret_val
     End Function
     '//////////////////////////////////////////////////////////////////
@@ -2995,6 +2999,7 @@ gogo:
                                 If IsNumeric(s) = False Then
                                     Dim moji As String = s
                                     ret_val = InputCheck(moji)
+                                    If FlagError = 1 Then Return Nothing
                                 Else
                                     ret_val = s
                                 End If
@@ -3394,8 +3399,8 @@ Dialog:
             If FlagError = 1 Then
                 Return "fail"
             End If
-continue3:
             f5 = f5 + f3
+continue3:
 
             valx = valx + d
             js = js + 1
