@@ -36,11 +36,11 @@ Public Class LoadTests
         File.WriteAllLines(Path.Combine(folder, name), lines)
     End Sub
 
-    Private Sub WriteWave(ByVal name As String, ByVal bits As Short, ByVal data() As Byte)
+    Private Sub WriteWave(ByVal name As String, ByVal bits As Short, ByVal data() As Byte, Optional ByVal channels As Short = 1)
         Using w As New BinaryWriter(File.Create(Path.Combine(folder, name)))
             w.Write("RIFF".ToCharArray()) : w.Write(36 + data.Length) : w.Write("WAVEfmt ".ToCharArray())
-            w.Write(16) : w.Write(1S) : w.Write(1S) : w.Write(11025) : w.Write(11025 * bits \ 8)
-            w.Write(CShort(bits \ 8)) : w.Write(bits) : w.Write("data".ToCharArray()) : w.Write(data.Length) : w.Write(data)
+            w.Write(16) : w.Write(1S) : w.Write(channels) : w.Write(11025) : w.Write(11025 * channels * bits \ 8)
+            w.Write(CShort(channels * bits \ 8)) : w.Write(bits) : w.Write("data".ToCharArray()) : w.Write(data.Length) : w.Write(data)
         End Using
     End Sub
 
@@ -76,6 +76,10 @@ Public Class LoadTests
         Assert.Equal("WAVE形式のﾃﾞｰﾀです", Forms.Form25.Label14.Text)
         Assert.Equal("1", Forms.Form25.Label3.Text)
         Assert.Equal("4", Forms.Form25.Label4.Text)
+        ' Stereo keeps the left channel.
+        WriteWave("stereo.wav", 8, {0, 255, 128, 255, 64, 255}, 2)
+        Load("stereo.wav")
+        Assert.Equal({-128.0F, 0, -64}, Row(0))
     End Sub
 
     <Fact>
@@ -105,6 +109,9 @@ Public Class LoadTests
         Load("plane.vbxy")
         Assert.Equal(7, ReadFlag)
         Assert.Equal({4.0, 5, 6}, {MatData(2, 1), MatData(2, 2), MatData(2, 3)})
+        Write("plane.vbxy", "VBCONT", "3", "2", "0", "1", "0", "1", "1 2 3", "7 8 9")
+        Load("plane.vbxy")
+        Assert.Equal({7.0, 8, 9}, {MatData(2, 1), MatData(2, 2), MatData(2, 3)})
     End Sub
 
     <Fact>
@@ -125,6 +132,16 @@ Public Class LoadTests
         Load("bad.vbs")
         Assert.Equal(Message(39), ErrorShown())
         Assert.Equal(-1, ReadFlag)
+        ' A file that is gone by the time Load is pressed is not loaded.
+        For Each name In {"gone.vbs", "gone.vbxy"}
+            Load("tone.vbc")
+            Write(name, "VBSTAT", "1", "1", "1")
+            f.File1.Path = folder
+            f.File1.SelectedItem = name
+            File.Delete(Path.Combine(folder, name))
+            f.Command1.PerformClick()
+            Assert.Equal(-1, ReadFlag)
+        Next
     End Sub
 
     <Fact>
@@ -133,6 +150,13 @@ Public Class LoadTests
         Load("tone.vbc")
         f.Command3.PerformClick()
         Assert.True(Forms.Form24.Visible)
+        ' Flat data and a single sample still get axes.
+        Write("flat.vbc", "VBCALC", "11025", "0", "3", "0", "0", "0")
+        Write("one.vbc", "VBCALC", "11025", "0", "1", "5")
+        For Each name In {"flat.vbc", "one.vbc"}
+            Load(name)
+            Forms.Form24.Command1.PerformClick()
+        Next
     End Sub
 
     <Fact>

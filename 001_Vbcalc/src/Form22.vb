@@ -164,6 +164,7 @@ Friend Class Form22
 		' e.g. 11025 samples at 11025 Hz give 1 s.
 		If FFTflag >= 1 Then
 			ReadDataFFT()
+			If FlagError = 1 Then Exit Sub
 			ComboBox1.Text = Str(frequency) & "Hz"
 			tmax = record.n / frequency
 			Text2.Text = tmax
@@ -1180,6 +1181,7 @@ event0:
         End If
 
         If ReadFlag = -1 Then
+            FlagError = 1
             Exit Sub
         End If
         ' ReadFlag 4 means the last action was a plot, so the saved samples are copied back into
@@ -1196,7 +1198,7 @@ event0:
 
 			ReadFlag = FFTflag
 
-		ElseIf ReadFlag >= 1 Or ReadFlag <= 3 Then
+		ElseIf ReadFlag >= 1 And ReadFlag <= 3 Then
 
 			fft_n = record.n
 			fft_top = record.top
@@ -1212,6 +1214,7 @@ event0:
 		' loaded and FFTsw is left as it was.
 		If Not ReadFlag = FFTflag Then
 			Call UserError(40)
+			FlagError = 1
 			Exit Sub
 		End If
 
@@ -1354,6 +1357,8 @@ event2:
 				high = Math.Abs(1.5 * valmin_y)
 			End If
 		End If
+		' All-zero values have no range; one unit gives the step search a start.
+		If high = 0 Then high = 1
 
 
 		' Looks for a power-of-ten step giving 3 to 14 ticks, and switches to 5 when only 1 or 2
@@ -1597,6 +1602,8 @@ event2:
 				high = Math.Abs(1.5 * valmin_y)
 			End If
 		End If
+		' All-zero values have no range; one unit gives the step search a start.
+		If high = 0 Then high = 1
 
 
 		sx1 = 1

@@ -88,6 +88,7 @@ Friend Class Form23
 		If thread <> "VBCALC" Then
 			Dim N As Integer = 39
 			UserError(N)
+			FR.Close()
 			FlagError = 1
 			ReadFlag = -1
 			Exit Sub
@@ -120,7 +121,7 @@ Friend Class Form23
 		' ReadFlag codes: 1 WAVE, 2 VBCALC, 3 VBSTAT, 5 Excel statistics, 6 Excel matrix, 7
 		' VBCONT; below 1 means nothing is loaded.
 		ReadFlag = 2
-		FileClose()
+		FR.Close()
 		If ReadFlag < 1 Then
 			Form25.Label14.Text = "ﾃﾞｰﾀが記録関数に読み込まれていません"
 		ElseIf ReadFlag = 1 Then
@@ -337,7 +338,7 @@ DispV:
 ErrorHandler: 
 		Resume Recover
 Recover:
-		FR.Close()
+		If FR IsNot Nothing Then FR.Close()
 		ReadFlag = -1
 		On Error GoTo 0
 	End Sub
@@ -592,8 +593,9 @@ ErrorHandler:
 		ival1 = CInt(bl2 + 256 * (bm2 + 256 * (bh2 + 256 * tb2)))
 		Text2.Text = CStr(ival1)
 		'change data size to data*1
-		' The byte count becomes a sample count: 2 bytes a sample at 16 bits, twice that in stereo.
-		If [sbyte] = 16 Then ival1 = ival1 \ (2 * streo)
+		' The byte count becomes a sample count: 1 byte a sample at 8 bits and 2 at 16, twice that
+		' in stereo.
+		ival1 = ival1 \ (([sbyte] \ 8) * streo)
 		If ival1 > 500000 Then
 			record.n = 500000
 		Else
@@ -602,9 +604,10 @@ ErrorHandler:
 		record.top = 0
 		record.last = record.n
 		record.m = 1
-		If ([sbyte] = 8) And (streo = 1) Then
+		If [sbyte] = 8 Then
+			' In stereo each frame is two bytes, left first, and only the left one is kept.
 			For i = 1 To record.n
-				FileGet(FIP, tb1, i + 44)
+				FileGet(FIP, tb1, streo * (i - 1) + 45)
 				record.Xdata(0, i) = tb1 - 128
 			Next 
 		ElseIf ([sbyte] = 16) And (streo = 1) Then 
@@ -647,6 +650,7 @@ ErrorHandler:
 		Exit Sub
 ErrorHandler: 
 		FileClose()
+		ReadFlag = -1
 	End Sub
 	Private Sub ReadExcelFile()
 		Dim j, i As Integer
@@ -749,6 +753,7 @@ Recover:
 		If thread <> "VBCONT" Then
 			Dim N1 As Integer = 39
 			UserError(N1)
+			FR.Close()
 
 			FlagError = 1
 			ReadFlag = -1
@@ -770,7 +775,8 @@ Recover:
 
 		M = 0
 		While FR.Peek > -1
-			thread = FR.ReadLine
+			' The closing space ends the last value of a line like the others.
+			thread = FR.ReadLine & " "
 			i = 0
 			M = M + 1
 			Do 
@@ -778,8 +784,6 @@ Recover:
 				' Tokens are separated by spaces; the loop ends once no space is left in the rest
 				' of the line.
 				n = InStr(thread, " ")
-				' A line with no space gives Mid a negative length, which raises an error and ends
-				' in Recover.
 				j = Mid(thread, 1, n - 1)
 				i = i + 1
 				MatData(M, i) = Val(Trim(j))
@@ -798,7 +802,7 @@ Recover:
 ErrorHandler: 
 		Resume Recover
 Recover:
-		FR.Close()
+		If FR IsNot Nothing Then FR.Close()
 		ReadFlag = -1
 		On Error GoTo 0
 	End Sub

@@ -155,6 +155,9 @@ Friend Class Form24
 				high = Math.Abs(1.5 * valmin_y)
 			End If
 		End If
+		' A single sample or all-zero data has no range; one unit gives the step searches a start.
+		If wide = 0 Then wide = 1
+		If high = 0 Then high = 1
 
 		step_x = 1 '刻み作成
 		' This tries powers of ten until the range holds 3 to 14 steps. Example: a range of 7 at
