@@ -52,6 +52,10 @@ Public Class ContourTests
         ' below the rim's highest one.
         Dim middle = BluePixels(shot).Where(Function(p) Math.Abs(p.X - shot.Width \ 2) < 3).Select(Function(p) p.Y).ToArray()
         Assert.True(middle.Max() - middle.Min() > 20)
+        ' A constant function gives a flat surface.
+        Calc("0*x*y+1")
+        f.Command4.PerformClick()
+        Assert.True(BluePixels(Screen(Forms.Form11.PictureBox1)).Count > 200)
     End Sub
 
     <Fact>

@@ -53,6 +53,11 @@ Public Class WaveTests
         f.Check1.CheckState = CheckState.Checked
         Make("x", "0.001")
         Assert.Equal("VBCALC", File.ReadAllLines(Path.Combine(folder, "vbcsound.vbc"))(0))
+        f.Text3.Text = "tone"
+        f.Command1.PerformClick()
+        f.Command1.PerformClick()
+        Assert.Equal("tone.vbc", f.Text3.Text)
+        Assert.Equal({"tone.vbc", "vbcsound.vbc"}, Directory.GetFiles(folder).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n).ToArray())
     End Sub
 
     <Fact>

@@ -369,14 +369,14 @@ ErrorExit:
 		If IsNumeric(imm) = 0 Then Exit Sub
 		main = Val(imm)
 		' With no usable level range, only the colour fill is drawn, and only in colour mode.
-		' FlagLine is -1 for that call and set back to 1 afterwards.
+		' FlagLine is -1 for that call and then follows CheckBox1 again.
 		If main < 1 Or minc >= maxc Then
 			If ColorFlag = 1 Then
 				FlagLine = -1
 				Call GraphPictureContour()
 				Call DrawContourColor()
 				g.Dispose()
-				FlagLine = 1
+				If Not CheckBox1.Checked Then FlagLine = 1
 			End If
 			Exit Sub
 		End If
@@ -549,8 +549,8 @@ ErrorExit:
 		' gives 0.1.
 		xs = XLength * interval_x / (valmax_x - valmin_x)
 		ys = YLength * interval_y / (valmax_y - valmin_y)
-		' Maps the value range onto 0..ZLength. Cmax must exceed Cmin for a finite scale.
-		zzs = ZLength / (Cmax - Cmin)
+		' Maps the value range onto 0..ZLength. A constant function, Cmax = Cmin, stays flat.
+		If Cmax > Cmin Then zzs = ZLength / (Cmax - Cmin)
 
 		xp(0) = 0
 		yp(0) = 0
@@ -632,7 +632,7 @@ ErrorExit:
 
 		xc = XLength * interval_x / (valmax_x - valmin_x)
 		yc = YLength * interval_y / (valmax_y - valmin_y)
-		zzs = ZLength / (Cmax - Cmin)
+		If Cmax > Cmin Then zzs = ZLength / (Cmax - Cmin)
 
 		hmax = HideCntrSize - 1
 		S = cwide / hmax
@@ -995,7 +995,7 @@ ErrorExit:
 		On Error GoTo OverFlow
 		xs = XLength * interval_x / (valmax_x - valmin_x)
 		ys = YLength * interval_y / (valmax_y - valmin_y)
-		zzs = ZLength / (Cmax - Cmin)
+		If Cmax > Cmin Then zzs = ZLength / (Cmax - Cmin)
 
 		mypen = New Pen(Color.Black, 1.0!)
 

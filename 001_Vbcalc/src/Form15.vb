@@ -69,7 +69,7 @@ Friend Class Form15
         For i = 1 To nsp
             If Box(i) = FuncTable(fmn).para(1) Then
                 Box(i) = Str(v)
-                BagState(i) = 3 : BagValue(i) = 4 : BagLink(i) = 0
+                BoxState(i) = 3 : BoxValue(i) = 4 : Link(i) = 0
             End If
         Next i
     End Sub

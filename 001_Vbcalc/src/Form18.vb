@@ -295,6 +295,8 @@ L1000:
 	End Sub
 	
 	Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command2.Click
+		' FlagEvent stops a grid that is still being computed.
+		FlagEvent = 1
 		Me.Close()
     End Sub
 	

@@ -244,9 +244,9 @@ Friend Class Form21
 
         '----------- ファイルを作る -----------
         If VBcalcFlag = 1 Then
-            ' Text3 still holds the in-progress text, so clearing it makes MakeVBcalcFile use
-            ' vbcsound.vbc.
-            Text3.Text = ""                     ' テキストボックスをリセット
+            ' Text3 still holds the in-progress text, so the name goes back without its .wav for
+            ' MakeVBcalcFile.
+            Text3.Text = Microsoft.VisualBasic.Left(fo1, Len(fo1) - 4)
             MakeVBcalcFile()                    ' vbcalcが作成するファイル形式にする
         Else
             MakeWaveFile()                      ' Waveファイル形式にする
@@ -304,7 +304,8 @@ errskip:
         fo1 = Text3.Text
         If fo1 = "" Then
             fo1 = "vbcsound.vbc"
-        Else : fo1 = fo1 + ".vbc"
+        ElseIf LCase(Microsoft.VisualBasic.Right(fo1, 4)) <> ".vbc" Then
+            fo1 = fo1 + ".vbc"
         End If
         Fnum = FreeFile()                    '　ファイルオープン
         If Microsoft.VisualBasic.Right(CurDir(), 1) <> "\" Then

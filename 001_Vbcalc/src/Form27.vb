@@ -306,7 +306,7 @@ Errorhandler:
 			Text5.Text = CStr(b2)
 			Text6.Text = CStr(j2)
 		End If
-		If (b1 < 0 Or b2 < 0 Or i1 <= 0 Or j2 <= 0) Then
+		If (b1 < 0 Or b2 < 0 Or i1 <= 1 Or j2 <= 1) Then
 			int_Renamed = 46
 			Call UserError(int_Renamed)
 			FlagError = 1

@@ -379,7 +379,7 @@ errexit:
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Val gives 0 for text that is not a number, which the clamp turns into 1. The new
         ' interval applies on the next XYZChart call, while FlagStop = 1 halts the current one.
-        Interval = Val(Trim(TextBox1.Text))
+        Interval = Math.Min(Math.Max(Val(Trim(TextBox1.Text)), 0), Integer.MaxValue)
         If Interval < 1 Then Interval = 1
         FlagStop = 1
     End Sub

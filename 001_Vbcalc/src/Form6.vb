@@ -306,10 +306,11 @@ L1:
         If app_name = "IEXPLORE.EXE" Then
 
             If Microsoft.VisualBasic.Right(app_path, 1) <> "\" Then
-                ' With CurDir "C:\calc" this gives "C:\calc\IEXPLORE.EXE C:\calc\Vbcalc.htm".
-                app_path = app_path + "\" + "IEXPLORE.EXE" + " " + app_path & "\" + "Vbcalc.htm"
+                ' With CurDir "C:\calc" this gives "C:\calc\IEXPLORE.EXE" "C:\calc\Vbcalc.htm", each
+                ' path quoted so that spaces in it stay.
+                app_path = Chr(34) + app_path + "\" + "IEXPLORE.EXE" + Chr(34) + " " + Chr(34) + app_path & "\" + "Vbcalc.htm" + Chr(34)
             Else
-                app_path = app_path + "IEXPLORE.EXE" + " " + app_path & "" + "Vbcalc.htm"
+                app_path = Chr(34) + app_path + "IEXPLORE.EXE" + Chr(34) + " " + Chr(34) + app_path & "" + "Vbcalc.htm" + Chr(34)
             End If
 
 
@@ -333,11 +334,11 @@ L1:
 
             If Microsoft.VisualBasic.Right(app_path, 1) <> "\" Then
                 ' With CurDir "D:\calc" this gives "C:\Program Files\Internet
-                ' Explorer\IEXPLORE.EXE D:\calc\Vbcalc.htm". The manual is still taken from the
+                ' Explorer\IEXPLORE.EXE" "D:\calc\Vbcalc.htm". The manual is still taken from the
                 ' current directory.
-                app_path = char1 & ":" + app_name1 + " " & app_path & "" & "\" & "Vbcalc.htm"
+                app_path = Chr(34) & char1 & ":" + app_name1 + Chr(34) + " " + Chr(34) & app_path & "" & "\" & "Vbcalc.htm" & Chr(34)
             Else
-                app_path = char1 & ":" + app_name1 + " " & app_path & "Vbcalc.htm"
+                app_path = Chr(34) & char1 & ":" + app_name1 + Chr(34) + " " + Chr(34) & app_path & "Vbcalc.htm" & Chr(34)
             End If
 
         End If

@@ -159,7 +159,7 @@ L1:
             dp = (b(n - 1) * c(n - 2) - b(n) * c(n - 3)) / r
             dq = (b(n) * c(n - 2) - b(n - 1) * (c(n - 1) - b(n - 1))) / r
             p = p + dp : q = q + dq
-        Loop Until (System.Math.Abs(dp) <= eps Or System.Math.Abs(dq) <= eps)
+        Loop Until (System.Math.Abs(dp) <= eps And System.Math.Abs(dq) <= eps)
         ' Copy the quotient back into coef in ascending order: for n = 3, coef(1) = b(0) and
         ' coef(0) = b(1).
         For l = 0 To n - 2
@@ -2222,7 +2222,7 @@ L0:
             valmin_y = Gdata2(1).y
         End If
 
-        For i = 2 To ng
+        For i = 2 To ng + 1
             ' 最大値
             If valmax_x < Gdata(i).x Then
                 valmax_x = Gdata(i).x
@@ -2443,7 +2443,7 @@ L0:
         valmin_x = Gdata(1).x
         valmax_y = Gdata(1).y
         valmin_y = Gdata(1).y
-        For i = 2 To ng
+        For i = 2 To ng + 1
             ' 最大値
             If valmax_x < Gdata(i).x Then
                 valmax_x = Gdata(i).x
