@@ -106,7 +106,7 @@ Friend Class Form28
         interval_y = (valmax_y - valmin_y) / (freqfft)
         fx = XLength * interval_x / (valmax_x - valmin_x)
         fy = YLength * interval_y / (valmax_y - valmin_y)
-        cp = ZLength / (Cmax - Cmin)
+        If Cmax > Cmin Then cp = ZLength / (Cmax - Cmin)
 
 
         Call GraphXYZAxis2()
