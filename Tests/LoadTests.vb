@@ -133,6 +133,7 @@ Public Class LoadTests
         Assert.Equal(Message(39), ErrorShown())
         Assert.Equal(-1, ReadFlag)
         ' A file that is gone by the time Load is pressed is not loaded.
+        Write("tone.vbc", "VBCALC", "11025", "0", "1", "1")
         For Each name In {"gone.vbs", "gone.vbxy"}
             Load("tone.vbc")
             Write(name, "VBSTAT", "1", "1", "1")
