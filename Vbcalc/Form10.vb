@@ -88,13 +88,11 @@ Partial Friend Class Form10
 	End Sub
 	''' <summary>
 	''' ColorFlag toggles between 1 and -1. When FlagRegist is -1, colour stays off, the check is
-	''' cleared, and message number 100, the value of CntrSize, is shown.
+	''' cleared, and message number 100 is shown.
 	''' </summary>
 	Private Sub Check1_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check1.CheckStateChanged
-		Dim msg As Integer
 		If FlagRegist = -1 Then
-			msg = CntrSize
-			Call UserError(msg)
+			Call UserError(100)
 			FlagError = 1
 			Check1.CheckState = System.Windows.Forms.CheckState.Unchecked
 			ColorFlag = -1
@@ -123,7 +121,6 @@ Partial Friend Class Form10
 	Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
 		Dim cbox1(1000) As Object
 		Dim CBoxState(1000), CBoxValue(1000), cLink(1000) As Integer
-		Dim msg As Integer
 		Dim x, cc, n1, k, vol, j As Integer
 		Dim v, avx, avy, avc, minc, sqs, vx, vy As Object
 		Dim ibs As Double
@@ -178,8 +175,7 @@ Partial Friend Class Form10
 
 		vol = FuncTable(fmn).npara
 		If vol > 2 Then
-			msg = 31
-			Call UserError(msg)
+			Call UserError(31)
 			FlagError = 1
 			FlagGraph = -1
 			Exit Sub
@@ -187,8 +183,7 @@ Partial Friend Class Form10
 
 		For cc = 1 To vol
 			If FuncTable(fmn).para(cc) <> "x" And FuncTable(fmn).para(cc) <> "y" Then
-				msg = 32
-				Call UserError(msg)
+				Call UserError(32)
 				FlagError = 1
 				FlagGraph = -1
 				Exit Sub
@@ -221,8 +216,7 @@ Partial Friend Class Form10
 		If n > 10 And FlagRegist = -1 Then
 			n = 10
 			Text3.Text = n
-			msg = 106
-			Call UserError(msg)
+			Call UserError(106)
 		End If
 
 		ib = avx
@@ -240,8 +234,7 @@ Partial Friend Class Form10
 		If m > 10 And FlagRegist = -1 Then
 			m = 10
 			Text6.Text = m
-			msg = 106
-			Call UserError(msg)
+			Call UserError(106)
 		End If
 
 		On Error GoTo OverFlow
@@ -588,10 +581,8 @@ ErrorExit:
 
 	End Sub
 	Private Sub Command5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command5.Click
-		Dim msg As Integer
 		If FlagRegist = -1 Then
-			msg = CntrSize
-			Call UserError(msg)
+			Call UserError(100)
 			FlagError = 1
 			Exit Sub
 		End If
@@ -872,11 +863,8 @@ ErrorExit:
 	End Sub
 	Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
 
-		Dim msg As Integer
-
 		If FlagRegist = -1 Then
-			msg = CntrSize
-			Call UserError(msg)
+			Call UserError(100)
 			FlagError = 1
 			Exit Sub
 		End If

@@ -86,8 +86,7 @@ Friend Class Form23
 		Dim thread As String
 		thread = FR.ReadLine
 		If thread <> "VBCALC" Then
-			Dim N As Integer = 39
-			UserError(N)
+			UserError(39)
 			FR.Close()
 			FlagError = 1
 			ReadFlag = -1
@@ -216,8 +215,7 @@ Recover:
 		Dim j, thread As String
 		thread = FR.ReadLine
 		If thread <> "VBSTAT" Then
-			Dim N As Integer = 39
-			UserError(N)
+			UserError(39)
 			FlagError = 1
 			ReadFlag = -1
 			Exit Sub
@@ -229,8 +227,7 @@ Recover:
 		record.n = Val(thread)
 		'read data
 		If record.m < 1 Or record.m > 3 Then
-			Dim N As Integer = 41
-			UserError(N)
+			UserError(41)
 			FlagError = 1
 			ReadFlag = -1
 			Exit Sub
@@ -253,8 +250,7 @@ Recover:
 		' A short column is rejected only while under the cap; once the cap is reached, the count
 		' already fits the array.
 		If k < 500000 And k < record.n Then
-			Dim N As Integer = 43
-			UserError(N)
+			UserError(43)
 			FlagError = 1
 			ReadFlag = -1
 			Exit Sub
@@ -275,16 +271,14 @@ Recover:
 		End While
 		
 		If L < 500000 And L < record.n Then
-			Dim N As Integer = 43
-			UserError(N)
+			UserError(43)
 			FlagError = 1
 			ReadFlag = -1
 			Exit Sub
 		End If
 		' Every column must have the same number of values as the first.
 		If k <> L Then
-			Dim N As Integer = 43
-			UserError(N)
+			UserError(43)
 			FlagError = 1
 			ReadFlag = -1
 			Exit Sub
@@ -304,15 +298,13 @@ Recover:
 			End If
 		End While
 		If M < 500000 And M < record.n Then
-			Dim N As Integer = 43
-			UserError(N)
+			UserError(43)
 			FlagError = 1
 			ReadFlag = -1
 			Exit Sub
 		End If
 		If L <> M Then
-			Dim N As Integer = 43
-			UserError(N)
+			UserError(43)
 			FlagError = 1
 			ReadFlag = -1
 			Exit Sub
@@ -751,8 +743,7 @@ Recover:
 		Dim thread As String
 		thread = FR.ReadLine
 		If thread <> "VBCONT" Then
-			Dim N1 As Integer = 39
-			UserError(N1)
+			UserError(39)
 			FR.Close()
 
 			FlagError = 1

@@ -52,7 +52,6 @@ Friend Class Form27
 		Dim k As Double
 		Dim i, j, Nu As Integer
 		Dim s0, si, sj, smean, s2, s3 As Double
-		Dim int_Renamed As Integer
 		Dim t(35), Alpha1(35) As Double
 		On Error GoTo Errorhandler
 		' 母集団データ読込み
@@ -68,8 +67,7 @@ Friend Class Form27
 			' else stops with code 45 before Xdata is read.
 			i = Val(Form25.Text1.Text) - 1
 			If i < 0 Or i > (record.m - 1) Then
-				int_Renamed = 45
-				Call UserError(int_Renamed)
+				Call UserError(45)
 				FlagError = 1
 				Exit Sub
 			End If
@@ -111,8 +109,7 @@ Friend Class Form27
 			tk = System.Math.Sqrt(j - 1) * System.Math.Abs(smean - s0) / sj
 			Nu = j - 1
 		Else 
-			int_Renamed = 46
-			Call UserError(int_Renamed)
+			Call UserError(46)
 			FlagError = 1
 			Exit Sub
 		End If
@@ -202,8 +199,7 @@ Friend Class Form27
 				If Nu > 0 Then
 					k = t(Nu)
 				Else 
-					int_Renamed = 46
-					Call UserError(int_Renamed)
+					Call UserError(46)
 					FlagError = 1
 					Exit Sub
 				End If
@@ -221,8 +217,7 @@ Friend Class Form27
 				If Nu > 0 Then
 					k = Alpha1(Nu)
 				Else 
-					int_Renamed = 46
-					Call UserError(int_Renamed)
+					Call UserError(46)
 					FlagError = 1
 					Exit Sub
 				End If
@@ -260,7 +255,6 @@ Errorhandler:
 		Dim sumx As Object
 		Dim a1, b1, v1, v2 As Double
 		Dim a2, b2, sumprod As Double
-		Dim int_Renamed As Integer
 		If RecordFlag = - 1 Then
 			a1 = Val(Text1.Text)
 			b1 = Val(Text2.Text)
@@ -274,8 +268,7 @@ Errorhandler:
 			ix = Val(Form25.Text1.Text) - 1
 			' Rows ix and ix + 1 are compared, so the last accepted 1-based entry is record.m − 1.
 			If (ix < 0) Or (ix > (record.m - 2)) Then
-				int_Renamed = 45
-				UserError(int_Renamed)
+				UserError(45)
 				FlagError = 1
 				Exit Sub
 			End If
@@ -307,8 +300,7 @@ Errorhandler:
 			Text6.Text = CStr(j2)
 		End If
 		If (b1 < 0 Or b2 < 0 Or i1 <= 1 Or j2 <= 1) Then
-			int_Renamed = 46
-			Call UserError(int_Renamed)
+			Call UserError(46)
 			FlagError = 1
 			Exit Sub
 		End If
@@ -1140,18 +1132,16 @@ Errorhandler:
 		Dim i, k, j, m As Integer
 		Dim xx(37), Alpha1(37) As Double
 		On Error GoTo Errorhandler
-		Dim n, int_Renamed As Integer
+		Dim n As Integer
 		' The test reads rows 0 and 1 of record, so it needs ReadFlag of at least 3 and two rows;
 		' either failure reports code 47.
 		If (ReadFlag < 3) Then
-			int_Renamed = 47
-			Call UserError(int_Renamed)
+			Call UserError(47)
 			FlagError = 1
 			Exit Sub
 		End If
 		If (record.m < 2) Then
-			int_Renamed = 47
-			Call UserError(int_Renamed)
+			Call UserError(47)
 			FlagError = 1
 			Exit Sub
 		End If
@@ -1169,8 +1159,7 @@ Errorhandler:
 		ElseIf k > 0 And m > 0 Then 
 			i = (k - 1) * (m - 1)
 		Else 
-			int_Renamed = 48
-			Call UserError(int_Renamed)
+			Call UserError(48)
 			FlagError = 1
 			Exit Sub
 		End If
@@ -1278,8 +1267,7 @@ Errorhandler:
 				If i > 0 Then
 					kai1 = xx(i)
 				Else 
-					int_Renamed = 46
-					Call UserError(int_Renamed)
+					Call UserError(46)
 					FlagError = 1
 					Exit Sub
 				End If
@@ -1305,8 +1293,7 @@ Errorhandler:
 				If i > 0 Then
 					kai1 = Alpha1(i)
 				Else 
-					int_Renamed = 46
-					Call UserError(int_Renamed)
+					Call UserError(46)
 					FlagError = 1
 					Exit Sub
 				End If

@@ -229,7 +229,7 @@ L0:
             ' The product's power is the sum of the powers; above SolSize it would not fit in
             ' coef, so error 54 stops before any write.
             If Jisu + JisuExp > SolSize Then
-                UserError((54))
+                UserError(54)
                 FlagError = 1
                 Exit Sub
             End If
@@ -303,7 +303,7 @@ L0:
             ' use.
             JisuExp = SearchFactor(moji)
             If JisuExp > SolSize Then
-                UserError((54))
+                UserError(54)
                 FlagError = 1
                 CoefExpand = -1
                 Exit Function
@@ -325,7 +325,7 @@ L0:
                     If Vname = "" Then
                         Vname = FormTable(fmn).Fname(k)
                     ElseIf Vname <> FormTable(fmn).Fname(k) Then
-                        UserError((52))
+                        UserError(52)
                         FlagError = 1
                         CoefExpand = -1
                         Exit Function
@@ -423,7 +423,7 @@ L0:
             System.Windows.Forms.Application.DoEvents()
             JisuExp = SearchFactor(moji)
             If JisuExp > SolSize Then
-                UserError((54))
+                UserError(54)
                 FlagError = 1
                 CoefFactor = -1
                 Exit Function
@@ -442,7 +442,7 @@ L0:
                     If Vname = "" Then
                         Vname = FormTable(fmn).Fname(k)
                     ElseIf Vname <> FormTable(fmn).Fname(k) Then
-                        UserError((52))
+                        UserError(52)
                         FlagError = 1
                         CoefFactor = -1
                         Exit Function
@@ -519,7 +519,7 @@ L0:
             System.Windows.Forms.Application.DoEvents()
             JisuExp = SearchExpand(Emoji)
             If JisuExp > SolSize Then
-                UserError((54))
+                UserError(54)
                 FlagError = 1
                 ExpandTransfer = -1
                 Exit Function
@@ -532,7 +532,7 @@ L0:
             Next_form = NowForm
             Jisu = CoefExpand(Next_form)
             If Jisu > SolSize Then
-                UserError((54))
+                UserError(54)
                 FlagError = 1
                 ExpandTransfer = -1
                 Exit Function
@@ -546,7 +546,7 @@ L0:
                 ' More than SolSize stored factors is error 54, since expd has SolSize + 1 slots
                 ' and is filled from index 1.
                 If i > SolSize Then
-                    UserError((54))
+                    UserError(54)
                     FlagError = 1
                     ExpandTransfer = -1
                     Exit Function
@@ -653,7 +653,7 @@ L0:
             cf(i) = cf(i) - sol * cf(i + 1) : cf(i) = cf(i) / coeff
         Next i
         If System.Math.Abs(cf(0)) > eps Then
-            UserError((53))
+            UserError(53)
             FlagError = 1
             Factoring = -1
             Exit Function
@@ -733,7 +733,7 @@ L1:
             Do
                 ed = ed + 1
                 If ed > MojiKei Then
-                    UserError((22))
+                    UserError(22)
                     FlagError = 1
                     SearchExpand = -1
                     Exit Function
@@ -748,7 +748,7 @@ L1:
             Loop Until k = 0
             form_max = ed - 1
         Else
-            UserError((22))
+            UserError(22)
             FlagError = 1
             SearchExpand = -1
             Exit Function
@@ -767,13 +767,13 @@ L1:
             Loop Until Mid(moji, ed, 1) = "*"
             Jisu_letter = Mid(moji, form_max + 3, ed - form_min - 1)
             If Not IsNumeric(Jisu_letter) Then
-                UserError((22))
+                UserError(22)
                 SearchExpand = -1
                 Exit Function
             Else
                 Jisu = CInt(Jisu_letter)
                 If Jisu <= 0 Then
-                    UserError((14))
+                    UserError(14)
                     SearchExpand = -1
                     Exit Function
                 End If
@@ -787,7 +787,7 @@ L1:
                 If next_letter = "*" Then
                     Jisu = 1
                 Else
-                    UserError((22))
+                    UserError(22)
                     SearchExpand = -1
                     Exit Function
                 End If
@@ -858,7 +858,7 @@ L0:
             Loop Until ky >= 2
             max = ed - 1
         Else
-            UserError((22))
+            UserError(22)
             FlagError = 1
             SearchFactor = -1
             Exit Function
@@ -887,13 +887,13 @@ L0:
                 Loop While IsNumeric(letter)
                 letter = Mid(NowForm, go_min + 1, go_k - go_min - 1)
                 If Not IsNumeric(letter) Then
-                    UserError((22))
+                    UserError(22)
                     SearchFactor = -1
                     Exit Function
                 Else
                     Jisu = CInt(letter)
                     If Jisu <= 0 Then
-                        UserError((14))
+                        UserError(14)
                         SearchFactor = -1
                         Exit Function
                     End If
@@ -1072,7 +1072,7 @@ L0:
         ' Only a function of zero or one parameter can be scanned; anything else is error 28.
         i = FuncTable(fmn).npara
         If i > 1 Or i < 0 Then 'check numbers of parameters
-            UserError((28))
+            UserError(28)
             FlagError = 1
             Exit Sub
         End If
@@ -1113,7 +1113,7 @@ L0:
         distance = (JyoKaimax - JyoKaimin) / ng
         ' The judge value may not exceed the step width; otherwise error 29.
         If eps > distance Then
-            UserError((29))
+            UserError(29)
             FlagError = 1
             Exit Sub
         End If
@@ -1157,7 +1157,7 @@ L0:
                 ' More than SolSize roots is error 30; the jump to L2 still lists the roots found
                 ' so far.
                 If nSol > SolSize Then
-                    UserError((30))
+                    UserError(30)
                     FlagError = 1
                     GoTo L2
                 End If
@@ -1212,7 +1212,7 @@ L0:
         If FlagError = 0 And Math.Abs(next_val) <= eps Then
             nSol = nSol + 1
             If nSol > SolSize Then
-                UserError((30))
+                UserError(30)
                 FlagError = 1
                 GoTo L2
             End If
@@ -1305,7 +1305,7 @@ L4:
         Dim JyoKaimin, JyoKaimax, Jyou_ng, Kaikou_eps As Object
         Dim i1, idiff As Integer
         If FlagRegist = -1 Then
-            UserError((100))
+            UserError(100)
             FlagError = 1
             Exit Sub
         End If
@@ -1362,7 +1362,7 @@ L4:
         End If
         i = FuncTable(fmn).npara
         If i > 1 Or i < 0 Then 'check numbers of parameters
-            UserError((28))
+            UserError(28)
             FlagError = 1
             Exit Sub
         End If
@@ -1413,7 +1413,7 @@ L4:
         End If
         i = FuncTable(fmn).npara
         If i > 1 Or i < 0 Then 'check numbers of parameters
-            UserError((28))
+            UserError(28)
             FlagError = 1
             Exit Sub
         End If
@@ -1488,7 +1488,7 @@ L4:
         On Error GoTo L3
         distance = (JyoKaimax - JyoKaimin) / ng
         If eps > distance Then
-            UserError((29))
+            UserError(29)
             FlagError = 1
             Exit Sub
         End If
@@ -1553,7 +1553,7 @@ L4:
             If FlagError = 0 And Math.Abs(next1_val) <= eps Then
                 nSol = nSol + 1
                 If nSol > SolSize Then
-                    UserError((30))
+                    UserError(30)
                     FlagError = 1
                     GoTo L2
                 End If
@@ -1628,7 +1628,7 @@ L0:
         If FlagError = 0 And Math.Abs(next1_val) <= eps Then
             nSol = nSol + 1
             If nSol > SolSize Then
-                UserError((30))
+                UserError(30)
                 FlagError = 1
                 GoTo L2
             End If
@@ -2127,7 +2127,7 @@ L0:
             If FlagError = 0 And Math.Abs(next_val) <= eps Then
                 nSol = nSol + 1
                 If nSol > SolSize Then
-                    UserError((30))
+                    UserError(30)
                     FlagError = 1
                     Return -1
                 End If
