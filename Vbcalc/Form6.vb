@@ -183,7 +183,7 @@ Friend Class Form6
         '--------------------------------------------------------------------------------
         Dim varMsgBox1 As Object
         Dim inum As Integer
-        Dim namida As String
+        Dim DefPath As String
 
         If FlagEJ = 1 Then
 
@@ -231,11 +231,11 @@ Friend Class Form6
         ' gives "C:\VBCALC.DEF", and "C:\calc" gives "C:\calc\VBCALC.DEF".
         If Microsoft.VisualBasic.Right(fcd, 1) <> "\" Then
 
-            namida = CurDir() & "\VBCALC.DEF"
+            DefPath = CurDir() & "\VBCALC.DEF"
 
         Else
 
-            namida = CurDir() & "VBCALC.DEF"
+            DefPath = CurDir() & "VBCALC.DEF"
 
         End If
 
@@ -244,7 +244,7 @@ Friend Class Form6
 
 
         ' Output mode creates the file or empties an existing one.
-        FileOpen(inum, namida, OpenMode.Output)
+        FileOpen(inum, DefPath, OpenMode.Output)
 
         ' For a FlagEJ other than 1 or 2, no line is written and the file is left empty.
         If FlagEJ = 1 Then
