@@ -119,8 +119,8 @@ Partial Friend Class Form10
 		End If
 	End Sub
 	Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
-		Dim cbox1(1000) As Object
-		Dim CBoxState(1000), CBoxValue(1000), cLink(1000) As Integer
+		Dim cbox1(Nsize) As Object
+		Dim CBoxState(Nsize), CBoxValue(Nsize), cLink(Nsize) As Integer
 		Dim x, cc, n1, k, vol, j As Integer
 		Dim v, avx, avy, avc, minc, sqs, vx, vy As Object
 		Dim ibs As Double
@@ -1548,8 +1548,8 @@ ErrorExit:
 	''' </summary>
 	Public Sub GraphXYZSet()
 		'XYZ座標設定
-		alph = 6.28318530717958 * (AngleX / 360)
-		beta = 6.28318530717958 * (AngleY / 360)
+		alph = 2 * pi * (AngleX / 360)
+		beta = 2 * pi * (AngleY / 360)
 		XLength = 1
 		YLength = 1
 		ZLength = 1
@@ -1577,7 +1577,7 @@ ErrorExit:
 
 		' ReDim Preserve keeps the existing Xdata contents. The axis ranges are read from its row
 		' 1, columns 1 to 4.
-		ReDim Preserve record.Xdata(2, 500000)
+		ReDim Preserve record.Xdata(2, Rsize)
 		' record.n and record.m are point counts. They become interval counts after the copy,
 		' which is why the text boxes show one less.
 		n = record.n
@@ -1635,7 +1635,7 @@ ErrorExit:
 	End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim c, d, k As Integer
-        ReDim Preserve record.Xdata(2, 500000)
+        ReDim Preserve record.Xdata(2, Rsize)
         ' 7 is the ReadFlag value Button1_Click requires before reading matrix data.
         ReadFlag = 7
         ' Dimensions are point counts, one more than the interval counts.

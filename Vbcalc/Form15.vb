@@ -8,10 +8,10 @@ Friend Class Form15
     ''' <summary>
     ''' Bag holds a copy of the token list from index 1, so nsp may not exceed 1000.
     ''' </summary>
-    Private Bag() As Object = New Object(1000) {} '袋宣言
-    Private BagState() As Integer = New Integer(1000) {}
-    Private BagValue() As Integer = New Integer(1000) {}
-    Private BagLink() As Integer = New Integer(1000) {}
+    Private Bag() As Object = New Object(Nsize) {} '袋宣言
+    Private BagState() As Integer = New Integer(Nsize) {}
+    Private BagValue() As Integer = New Integer(Nsize) {}
+    Private BagLink() As Integer = New Integer(Nsize) {}
 
     '言語切替
     Private Sub EnglishJapanese()
@@ -79,10 +79,10 @@ Friend Class Form15
         Const dimension As Integer = 3
         Dim xa, xb As Double
         Dim i, j, nsp As Integer
-        Dim Box1(1000) As Object
-        Dim BoxState1(1000) As Integer
-        Dim BoxValue1(1000) As Integer
-        Dim Link1(1000) As Integer
+        Dim Box1(Nsize) As Object
+        Dim BoxState1(Nsize) As Integer
+        Dim BoxValue1(Nsize) As Integer
+        Dim Link1(Nsize) As Integer
         Dim h, k As Double
         Dim y3, y4, ze, t_x02, t_y01 As Double
         Dim m, tt1, np3 As Integer
@@ -91,7 +91,7 @@ Friend Class Form15
         Dim np1, np2 As Integer
         FlagError = 0 : FlagGraph = 1 : FlagEvent = 0  'エラーフラグオフ : グラフ実行フラグセット : イベント処理実行フラグオフ
         FlagInteg = -1 'クリエア
-        For i = 1 To 50
+        For i = 1 To Psize
             IntegTable(i).flag = -1 'フラグクリア
         Next
         '
@@ -264,10 +264,10 @@ ErrorEnd:
         Const dimension As Integer = 2
         Dim xa, xb As Double
         Dim i, j, nsp As Integer
-        Dim Box1(1000) As Object
-        Dim BoxState1(1000) As Integer
-        Dim BoxValue1(1000) As Integer
-        Dim Link1(1000) As Integer
+        Dim Box1(Nsize) As Object
+        Dim BoxState1(Nsize) As Integer
+        Dim BoxValue1(Nsize) As Integer
+        Dim Link1(Nsize) As Integer
         Dim h, k As Double
         Dim y3, y4, ze, t_x02, t_y01 As Double
         Dim m, tt1, np3 As Integer
@@ -276,7 +276,7 @@ ErrorEnd:
         Dim np1, np2 As Integer
         FlagError = 0 : FlagGraph = 1 : FlagEvent = 0  'エラーフラグオフ : グラフ実行フラグセット : イベント処理実行フラグオフ
         FlagInteg = -1 'クリエア
-        For i = 1 To 50
+        For i = 1 To Psize
             IntegTable(i).flag = -1 'フラグクリア
         Next
         '

@@ -43,10 +43,10 @@ Friend Class Form18
 	End Sub
 	
 	Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
-        Dim wBox(1000) As Object
-		Dim wState(1000) As Integer
-		Dim wValue(1000) As Integer
-		Dim wLink(1000) As Integer
+        Dim wBox(Nsize) As Object
+		Dim wState(Nsize) As Integer
+		Dim wValue(Nsize) As Integer
+		Dim wLink(Nsize) As Integer
         Dim i, j, k, q, stmax As Integer
 		Dim Flag As Integer
 		Dim temp As String

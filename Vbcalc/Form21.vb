@@ -47,7 +47,7 @@ Friend Class Form21
     '   作成開始
     '--------------------------------------
     Private Sub Command1_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Command1.Click
-        Dim State(1000) As Object, BS(1000), B(1000), By(1000) As Integer
+        Dim State(Nsize) As Object, BS(Nsize), B(Nsize), By(Nsize) As Integer
 
         FlagError = 0 : FlagEvent = 0 : FlagInteg = -1 : FlagGraph = 1                '初期設定
 

@@ -6,15 +6,15 @@ Friend Class Form22
 	''' writes spectrum values into the Im parts, counted by nfft, and Command7 scans them for the
 	''' peak.
 	''' </summary>
-	Dim fft(500000) As DComplex
+	Dim fft(Rsize) As DComplex
 	''' <summary>
 	''' Snapshot of Box/BoxState/BoxValue/Link taken after parsing. It is copied back before every
 	''' sample so each evaluation starts from the same parsed expression.
 	''' </summary>
-	Dim Bag(1000) As Object
-	Dim BagState(1000) As Integer
-	Dim BagValue(1000) As Integer
-	Dim BagLink(1000) As Integer
+	Dim Bag(Nsize) As Object
+	Dim BagState(Nsize) As Integer
+	Dim BagValue(Nsize) As Integer
+	Dim BagLink(Nsize) As Integer
 	Dim ngg As Integer
 	''' <summary>
 	''' Block length in seconds, ng / frequency. Bin i is plotted at i / delta Hz, e.g. ng 128 at
@@ -61,7 +61,7 @@ Friend Class Form22
 	Dim fft_top As Integer
 	Dim fft_last As Integer
 
-	Dim fft_data(500000) As Double
+	Dim fft_data(Rsize) As Double
 
 	Dim Wfn As Integer
 
@@ -1168,7 +1168,7 @@ event0:
 
 		' ReDim Preserve can change only the last bound, so record.Xdata must already have a first
 		' bound of 2.
-		ReDim Preserve record.Xdata(2, 500000)
+		ReDim Preserve record.Xdata(2, Rsize)
 
 		On Error GoTo event2
 

@@ -81,7 +81,7 @@ Friend Class Form23
 		
 		' Preserve keeps data already loaded; samples are stored from index 1 and up to 500000,
 		' and index 0 is not used.
-		ReDim Preserve record.Xdata(2, 500000)
+		ReDim Preserve record.Xdata(2, Rsize)
 		Dim FR As New System.IO.StreamReader(Fname)
 		Dim thread As String
 		thread = FR.ReadLine
@@ -103,8 +103,8 @@ Friend Class Form23
 		While FR.Peek > -1
 			thread = FR.ReadLine
 			i = i + 1
-			If i >= 500000 Then
-				record.n = 500000
+			If i >= Rsize Then
+				record.n = Rsize
 				Exit While
 			End If
 				record.Xdata(0, i) = Val(thread)
@@ -209,7 +209,7 @@ Recover:
 		ReadFlag = -1
 	End Sub
 	Private Sub ReadVbsFile()
-		ReDim Preserve record.Xdata(2, 500000)
+		ReDim Preserve record.Xdata(2, Rsize)
 		On Error GoTo ErrorHandler
 		Dim FR As New System.IO.StreamReader(Fname)
 		Dim j, thread As String
@@ -238,7 +238,7 @@ Recover:
 			k = k + 1
 			' Values past index 499999 are still read but not stored, so the loop keeps consuming
 			' this column's lines and the next column starts at the right line.
-			If k < 500000 Then
+			If k < Rsize Then
 				record.Xdata(0, k) = Val(thread)
 			End If
 			' Each column is a block of exactly n lines, one after another; stopping at n leaves
@@ -249,7 +249,7 @@ Recover:
 		End While
 		' A short column is rejected only while under the cap; once the cap is reached, the count
 		' already fits the array.
-		If k < 500000 And k < record.n Then
+		If k < Rsize And k < record.n Then
 			UserError(43)
 			FlagError = 1
 			ReadFlag = -1
@@ -262,7 +262,7 @@ Recover:
 		While FR.Peek > -1
 			thread = FR.ReadLine
 			L = L + 1
-			If L < 500000 Then
+			If L < Rsize Then
 				record.Xdata(1, L) = Val(thread)
 			End If
 			If L >= record.n Then
@@ -270,7 +270,7 @@ Recover:
 			End If
 		End While
 		
-		If L < 500000 And L < record.n Then
+		If L < Rsize And L < record.n Then
 			UserError(43)
 			FlagError = 1
 			ReadFlag = -1
@@ -290,14 +290,14 @@ Recover:
 		While FR.Peek > -1
 			thread = FR.ReadLine
 			M = M + 1
-			If M < 500000 Then
+			If M < Rsize Then
 				record.Xdata(2, M) = Val(thread)
 			End If
 			If M >= record.n Then
 				Exit While
 			End If
 		End While
-		If M < 500000 And M < record.n Then
+		If M < Rsize And M < record.n Then
 			UserError(43)
 			FlagError = 1
 			ReadFlag = -1
@@ -311,8 +311,8 @@ Recover:
 		End If
 DispV: 
 		' Clamp so n never exceeds the array's upper bound.
-		If record.n > 500000 Then
-			record.n = 500000
+		If record.n > Rsize Then
+			record.n = Rsize
 		End If
 		'display 
 		record.top = 0
@@ -345,7 +345,7 @@ Recover:
 		Dim tb2, bh2, bm2, bl2, tb3, bh3, bm3, bl3 As Byte
 		Dim ival1 As Integer
 		
-		ReDim Preserve record.Xdata(2, 500000)
+		ReDim Preserve record.Xdata(2, Rsize)
 		'Check whether the input file is Wave-file or not
 		On Error GoTo ErrorHandler
 		Dim FIP, filenum As Integer
@@ -442,8 +442,8 @@ Recover:
 		ival1 = CInt(bl2 + 256 * (bm2 + 256 * (bh2 + 256 * tb2)))
 		Text2.Text = CStr(ival1)
 		'change data size to data*1
-		If ival1 > 500000 Then
-			record.n = 500000
+		If ival1 > Rsize Then
+			record.n = Rsize
 		Else
 			record.n = ival1
 		End If
@@ -485,7 +485,7 @@ ErrorHandler:
 		Dim [sbyte] As Integer
 		Dim streo As Integer
 		
-		ReDim Preserve record.Xdata(2, 500000)
+		ReDim Preserve record.Xdata(2, Rsize)
 		'Check whether the input file is Wave-file or not
 		On Error GoTo ErrorHandler
 		Dim FIP, filenum As Integer
@@ -588,8 +588,8 @@ ErrorHandler:
 		' The byte count becomes a sample count: 1 byte a sample at 8 bits and 2 at 16, twice that
 		' in stereo.
 		ival1 = ival1 \ (([sbyte] \ 8) * streo)
-		If ival1 > 500000 Then
-			record.n = 500000
+		If ival1 > Rsize Then
+			record.n = Rsize
 		Else
 			record.n = ival1
 		End If
@@ -649,7 +649,7 @@ ErrorHandler:
 		Dim exObj As Object
 		exObj = New Object
 		Dim Strin As String
-		ReDim Preserve record.Xdata(2, 500000)
+		ReDim Preserve record.Xdata(2, Rsize)
 		On Error GoTo ErrorHandler
 		' Late binding needs Option Strict Off; if Excel cannot be created, control goes to
 		' Recover.
@@ -733,7 +733,7 @@ Recover:
 		On Error GoTo 0
 	End Sub
 	Private Sub ReadVbxyFile()
-		ReDim Preserve record.Xdata(2, 500000)
+		ReDim Preserve record.Xdata(2, Rsize)
 		On Error GoTo ErrorHandler
 		Dim i As Integer
 		Dim j, str2 As String

@@ -39,8 +39,8 @@ Friend Class Form24
 			TData_size = MsgBox("コンター用EXCELデータは、グラフ表示できません｡ ")
 			Exit Sub
 		End If
-		If record.n > 500000 Then
-			TData_size = 500000
+		If record.n > Rsize Then
+			TData_size = Rsize
 		Else
 			TData_size = record.n
 		End If

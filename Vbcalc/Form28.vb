@@ -192,8 +192,8 @@ errexit:
     ''' 0.940 = 1.806.
     ''' </summary>
     Private Sub GraphXYZSet()
-        alph = 6.28318530717958 * (AngleX / 360)
-        beta = 6.28318530717958 * (AngleY / 360)
+        alph = 2 * pi * (AngleX / 360)
+        beta = 2 * pi * (AngleY / 360)
 
         XLength = 1
         YLength = 1

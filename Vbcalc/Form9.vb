@@ -272,10 +272,10 @@ L0:
         Dim Save_form As String
         Dim Dpolish As Integer
 
-        For j = 1 To 500
-            ReDim Preserve FormTable(j).Fname(1000)
-            ReDim Preserve FormTable(j).State(1000)
-            ReDim Preserve FormTable(j).Value(1000)
+        For j = 1 To Msize
+            ReDim Preserve FormTable(j).Fname(Nsize)
+            ReDim Preserve FormTable(j).State(Nsize)
+            ReDim Preserve FormTable(j).Value(Nsize)
         Next j
         '
         On Error GoTo L0
@@ -285,7 +285,7 @@ L0:
         FlagGraph = -1
         FlagEvent = 0
         FlagInteg = -1
-        For i = 1 To 50
+        For i = 1 To Psize
             IntegTable(i).flag = -1 'すべてのﾃﾞｰﾀﾃｰﾌﾞﾙの無効化
         Next i
         '変数x用の関数f(x)の展開整理を行う関数Analizeの改定版
@@ -406,7 +406,7 @@ L0:
         FlagGraph = -1
         FlagEvent = 0
         FlagInteg = -1
-        For i = 1 To 50
+        For i = 1 To Psize
             IntegTable(i).flag = -1 'すべてのﾃﾞｰﾀﾃｰﾌﾞﾙの無効化
         Next i
         Vname = ""
@@ -505,7 +505,7 @@ L0:
         FlagGraph = -1
         FlagEvent = 0
         FlagInteg = -1
-        For i = 1 To 50
+        For i = 1 To Psize
             IntegTable(i).flag = -1 'すべてのﾃﾞｰﾀﾃｰﾌﾞﾙの無効化
         Next i
         ' Vname is cleared once here, not per bracket, so every bracket must use the same variable
@@ -1015,8 +1015,8 @@ L0:
     ''' </summary>
     Private Sub Command1_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Command1.Click
         Dim AllBox, next_box, i, j, k, i1 As Integer
-        Dim Save_Box(1000) As Object
-        Dim Save_State(1000), Save_Value(1000), Save_link(1000) As Integer
+        Dim Save_Box(Nsize) As Object
+        Dim Save_State(Nsize), Save_Value(Nsize), Save_link(Nsize) As Integer
         Dim next_point, Solution_x, val_x, next_val, distance As Double
         Dim moji As String
         Dim JyoKaimin, JyoKaimax, Jyou_ng, Kaikou_eps As Object
@@ -1292,12 +1292,12 @@ L4:
     ''' </summary>
     Private Sub Command3_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Command3.Click
         Dim AllBox As Integer
-        Dim Save_Box1(1000) As Object
-        Dim Save_State1(1000), Save_Value1(1000), Save_Link1(1000) As Integer
-        Dim Save_Box2(1000) As Object
-        Dim Save_State2(1000), Save_Value2(1000), Save_Link2(1000) As Integer
-        Dim Save_Box3(1000) As Object
-        Dim Save_State3(1000), Save_Value3(1000), Save_Link3(1000) As Integer
+        Dim Save_Box1(Nsize) As Object
+        Dim Save_State1(Nsize), Save_Value1(Nsize), Save_Link1(Nsize) As Integer
+        Dim Save_Box2(Nsize) As Object
+        Dim Save_State2(Nsize), Save_Value2(Nsize), Save_Link2(Nsize) As Integer
+        Dim Save_Box3(Nsize) As Object
+        Dim Save_State3(Nsize), Save_Value3(Nsize), Save_Link3(Nsize) As Integer
         Dim i, j, next_box1, next_box2, mid_box As Integer
         Dim next_point, distance, val_x, next1_val, Binary1_val, Binary2_val As Double
         Dim Solution_x, Solution_y1 As Double
@@ -2106,8 +2106,8 @@ L0:
         ' -1). There is no step limit. Example: x^2-2 on [1, 2] with LeftSign -1 tries 1.5 (f =
         ' 0.25), moves the right end there, then tries 1.25.
         Dim next_point, next_val As Double
-        Dim Save_Box(1000) As Object
-        Dim Save_State(1000), Save_Value(1000), Save_Link(1000) As Integer
+        Dim Save_Box(Nsize) As Object
+        Dim Save_State(Nsize), Save_Value(Nsize), Save_Link(Nsize) As Integer
         Dim i As Integer
         '区間の終端での保存
         On Error GoTo L0

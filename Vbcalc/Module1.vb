@@ -1894,7 +1894,7 @@ Dialog:
 
             Next
             ' More than 50 parameters is error 5.
-            If k > 50 Then
+            If k > Isize Then
                 j = 5
                 UserError(j)
                 FlagError = 1
