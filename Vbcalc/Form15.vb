@@ -161,7 +161,7 @@ Friend Class Form15
         If (np1 Mod 2) <> 0 Then
             ' Simpson's rule needs an even count, so an odd count is raised to the next even
             ' number, e.g. 21 becomes 22. The raised value is not written back to the text box.
-            np2 = CType(Fix(np1 / 2), Integer) : np1 = 2 * (np2 + 1)
+            np2 = Fix(np1 / 2) : np1 = 2 * (np2 + 1)
         End If
         If np1 > 10000 Then
             np1 = 10000
@@ -176,7 +176,7 @@ Friend Class Form15
         If np2 < 2 Or y3 >= y4 Then Exit Sub
         '分割数が奇数ならば偶数にする
         If (np2 Mod 2) <> 0 Then
-            p = CType(Fix(np2 / 2), Integer) : np2 = 2 * (p + 1)
+            p = Fix(np2 / 2) : np2 = 2 * (p + 1)
         End If
         If np2 > 10000 Then
             np2 = 10000
@@ -249,7 +249,7 @@ Friend Class Form15
         ' each, h=k=0.5, the weights sum to 36, and 0.25*36/9 = 1.
         ze = h * k * ze / 9
         FlagGraph = -1
-        Form1.Label1.Text = CType(ze, String)
+        Form1.Label1.Text = ze
         Exit Sub
 PutError:
         ' Any runtime error ends here with no result, and Form1.Label1 stays empty because the
@@ -427,7 +427,7 @@ ErrorEnd:
             If FlagEvent = 1 Then Exit Sub
         Loop Until j >= np1
         FlagGraph = -1
-        Form1.Label1.Text = CType(ze, String)
+        Form1.Label1.Text = ze
         Exit Sub
 PutError:
         Resume ErrorEnd

@@ -67,7 +67,7 @@ Friend Class Form9
         '展開整理関数Analizeの改定版
         Dim il As Integer
         Dim new_form As String
-        Dim Befoｒm, Aformula As String
+        Dim BeforeForm, Aformula As String
         On Error GoTo L1
 
         new_form = FormMoji
@@ -103,11 +103,11 @@ Friend Class Form9
         ElseIf coef(0) < 0 Then
             new_form = new_form & LTrim(Str(coef(0)))
         End If
-        If Befoｒm = "" Then
+        If BeforeForm = "" Then
             Aformula = new_form
         Else
             new_form = "(" & new_form & ")"
-            Aformula = Befoｒm & new_form & Aformula
+            Aformula = BeforeForm & new_form & Aformula
         End If
         FormMoji = Aformula
         Text5.Text = FormMoji

@@ -914,7 +914,7 @@ Dialog:
                 For i = 1 To fj
                     m1 = m1 * i
                 Next
-                c = CDbl(m / m1)
+                c = m / m1
             Case "power"
                 ' power(b, a) = b^a through logarithms, with no range check, so b must be positive
                 ' for a finite result.
