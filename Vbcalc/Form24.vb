@@ -79,7 +79,7 @@ Friend Class Form24
 
 		' This sets xmin, ymax, wide and high, which the scaling below depends on.
 		Call GraphPictureFrame()
-		Dim RED As New Pen(Color.Blue, 1)
+		Dim BLUE As New Pen(Color.Blue, 1)
 		outDevice = PictureBox1.CreateGraphics
 		PictureStartX = 20
 		PictureStartY = 20
@@ -101,7 +101,7 @@ Friend Class Form24
 			PointY1 = Math.Abs(PictureHeight * y1) + PictureStartY
 			PointX2 = Math.Abs(PictureWidth * x2) + PictureStartX
 			PointY2 = Math.Abs(PictureHeight * y2) + PictureStartY
-			outDevice.DrawLine(RED, PointX1, PointY1, PointX2, PointY2)
+			outDevice.DrawLine(BLUE, PointX1, PointY1, PointX2, PointY2)
 		Next i
 	End Sub
 
@@ -117,7 +117,7 @@ Friend Class Form24
 		Dim GRAY As New Pen(Color.Gray, 1)
 		Dim ippan As New System.Drawing.Font("Arial", 8)
 		Dim brushb As New SolidBrush(Color.Black)
-		Dim brushRED As New SolidBrush(Color.Magenta)
+		Dim brushMagenta As New SolidBrush(Color.Magenta)
 		Dim outDevice As Graphics
 
 		outDevice = PictureBox1.CreateGraphics()
@@ -242,7 +242,7 @@ ScaleY_Done:
 		' line.
 		outDevice.DrawString(xmin, ippan, brushb, PointX1 - 5, ytop)
 		outDevice.DrawString(xmax, ippan, brushb, PointX2 - 12, ytop)
-		outDevice.DrawString("x", ippan, brushRED, PointX2 + 5, ytop - 5)
+		outDevice.DrawString("x", ippan, brushMagenta, PointX2 + 5, ytop - 5)
 		' y1 = 0 is the top edge and x2 = 1 is the bottom edge; the zero line below reuses both.
 		y1 = (ymin - ymin) / high  '左横座標切片計算
 		x2 = (ymax - ymin) / high
@@ -261,7 +261,7 @@ ScaleY_Done:
 		' PointY2 is the bottom of the last vertical line and PointY1 is its top.
 		outDevice.DrawString(ymin, ippan, brushb, xtop - 15, PointY2 - 10)
 		outDevice.DrawString(ymax, ippan, brushb, xtop - 15, PointY1 - 5)
-		outDevice.DrawString("y", ippan, brushRED, xtop, PointY1 - 20)
+		outDevice.DrawString("y", ippan, brushMagenta, xtop, PointY1 - 20)
 
 		GRAY = New Pen(Color.Red, 1)  '赤色座標中心線 x軸
 		If ((xmax >= 0) And (xmin <= 0)) Then '中心線
